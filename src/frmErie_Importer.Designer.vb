@@ -1,0 +1,562 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmErie_Importer
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmErie_Importer))
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.TabControl1 = New System.Windows.Forms.TabControl()
+        Me.TabPage1 = New System.Windows.Forms.TabPage()
+        Me.IncidentListBox = New System.Windows.Forms.ListBox()
+        Me.PasswordTextBox = New System.Windows.Forms.TextBox()
+        Me.FireStationBindingSource = New System.Windows.Forms.BindingSource(Me.components)
+        Me.DataDemonDataSet = New Attendance_Demon.DataDemonDataSet()
+        Me.UserNameTextBox = New System.Windows.Forms.TextBox()
+        Me.popPortNumber = New System.Windows.Forms.NumericUpDown()
+        Me.PopHostTextBox = New System.Windows.Forms.TextBox()
+        Me.AcceptEmailFromTextBox = New System.Windows.Forms.TextBox()
+        Me.SubjectFilterTextBox = New System.Windows.Forms.TextBox()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.PictureBox2 = New System.Windows.Forms.PictureBox()
+        Me.LogListBox = New System.Windows.Forms.ListBox()
+        Me.Label8 = New System.Windows.Forms.Label()
+        Me.ParseIncidentButton = New System.Windows.Forms.Button()
+        Me.InboxCountTextBox = New System.Windows.Forms.TextBox()
+        Me.UnknowSenderCountTextBox = New System.Windows.Forms.TextBox()
+        Me.GetMailButton = New System.Windows.Forms.Button()
+        Me.NumberOfProcessedTextBox = New System.Windows.Forms.TextBox()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.TabPage2 = New System.Windows.Forms.TabPage()
+        Me.Label7 = New System.Windows.Forms.Label()
+        Me.PasswordTextBox2 = New System.Windows.Forms.TextBox()
+        Me.Label9 = New System.Windows.Forms.Label()
+        Me.UserextBox2 = New System.Windows.Forms.TextBox()
+        Me.PortNumber2 = New System.Windows.Forms.NumericUpDown()
+        Me.Label10 = New System.Windows.Forms.Label()
+        Me.Label12 = New System.Windows.Forms.Label()
+        Me.Label13 = New System.Windows.Forms.Label()
+        Me.PopServerNameTextBox2 = New System.Windows.Forms.TextBox()
+        Me.FromTextBox2 = New System.Windows.Forms.TextBox()
+        Me.SubjectFilterTextBox2 = New System.Windows.Forms.TextBox()
+        Me.Label17 = New System.Windows.Forms.Label()
+        Me.Label18 = New System.Windows.Forms.Label()
+        Me.RawIncidentListBox = New System.Windows.Forms.ListBox()
+        Me.FireStationTableAdapter = New Attendance_Demon.DataDemonDataSetTableAdapters.FireStationTableAdapter()
+        Me.TableAdapterManager = New Attendance_Demon.DataDemonDataSetTableAdapters.TableAdapterManager()
+        Me.TabControl1.SuspendLayout()
+        Me.TabPage1.SuspendLayout()
+        CType(Me.FireStationBindingSource, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DataDemonDataSet, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.popPortNumber, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.TabPage2.SuspendLayout()
+        CType(Me.PortNumber2, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Controls.Add(Me.TabPage1)
+        Me.TabControl1.Controls.Add(Me.TabPage2)
+        Me.TabControl1.Location = New System.Drawing.Point(25, 29)
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.SelectedIndex = 0
+        Me.TabControl1.Size = New System.Drawing.Size(1117, 490)
+        Me.TabControl1.TabIndex = 41
+        '
+        'TabPage1
+        '
+        Me.TabPage1.AutoScroll = True
+        Me.TabPage1.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.TabPage1.Controls.Add(Me.IncidentListBox)
+        Me.TabPage1.Controls.Add(Me.PasswordTextBox)
+        Me.TabPage1.Controls.Add(Me.UserNameTextBox)
+        Me.TabPage1.Controls.Add(Me.popPortNumber)
+        Me.TabPage1.Controls.Add(Me.PopHostTextBox)
+        Me.TabPage1.Controls.Add(Me.AcceptEmailFromTextBox)
+        Me.TabPage1.Controls.Add(Me.SubjectFilterTextBox)
+        Me.TabPage1.Controls.Add(Me.Label2)
+        Me.TabPage1.Controls.Add(Me.Label3)
+        Me.TabPage1.Controls.Add(Me.PictureBox2)
+        Me.TabPage1.Controls.Add(Me.LogListBox)
+        Me.TabPage1.Controls.Add(Me.Label8)
+        Me.TabPage1.Controls.Add(Me.ParseIncidentButton)
+        Me.TabPage1.Controls.Add(Me.InboxCountTextBox)
+        Me.TabPage1.Controls.Add(Me.UnknowSenderCountTextBox)
+        Me.TabPage1.Controls.Add(Me.GetMailButton)
+        Me.TabPage1.Controls.Add(Me.NumberOfProcessedTextBox)
+        Me.TabPage1.Controls.Add(Me.Label1)
+        Me.TabPage1.Controls.Add(Me.Label4)
+        Me.TabPage1.Location = New System.Drawing.Point(4, 25)
+        Me.TabPage1.Name = "TabPage1"
+        Me.TabPage1.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage1.Size = New System.Drawing.Size(1109, 461)
+        Me.TabPage1.TabIndex = 0
+        Me.TabPage1.Text = "Inport Incidents"
+        '
+        'IncidentListBox
+        '
+        Me.IncidentListBox.FormattingEnabled = True
+        Me.IncidentListBox.HorizontalScrollbar = True
+        Me.IncidentListBox.ItemHeight = 16
+        Me.IncidentListBox.Location = New System.Drawing.Point(411, 33)
+        Me.IncidentListBox.Name = "IncidentListBox"
+        Me.IncidentListBox.Size = New System.Drawing.Size(381, 404)
+        Me.IncidentListBox.TabIndex = 14
+        Me.IncidentListBox.TabStop = False
+        '
+        'PasswordTextBox
+        '
+        Me.PasswordTextBox.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopPassword", True))
+        Me.PasswordTextBox.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PasswordTextBox.Location = New System.Drawing.Point(482, 227)
+        Me.PasswordTextBox.Name = "PasswordTextBox"
+        Me.PasswordTextBox.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me.PasswordTextBox.ReadOnly = True
+        Me.PasswordTextBox.Size = New System.Drawing.Size(225, 23)
+        Me.PasswordTextBox.TabIndex = 175
+        '
+        'FireStationBindingSource
+        '
+        Me.FireStationBindingSource.DataMember = "FireStation"
+        Me.FireStationBindingSource.DataSource = Me.DataDemonDataSet
+        '
+        'DataDemonDataSet
+        '
+        Me.DataDemonDataSet.DataSetName = "DataDemonDataSet"
+        Me.DataDemonDataSet.SchemaSerializationMode = System.Data.SchemaSerializationMode.IncludeSchema
+        '
+        'UserNameTextBox
+        '
+        Me.UserNameTextBox.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopEmailAddress", True))
+        Me.UserNameTextBox.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.UserNameTextBox.Location = New System.Drawing.Point(482, 198)
+        Me.UserNameTextBox.Name = "UserNameTextBox"
+        Me.UserNameTextBox.ReadOnly = True
+        Me.UserNameTextBox.Size = New System.Drawing.Size(225, 23)
+        Me.UserNameTextBox.TabIndex = 174
+        '
+        'popPortNumber
+        '
+        Me.popPortNumber.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.FireStationBindingSource, "popPortNumber", True))
+        Me.popPortNumber.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.popPortNumber.Location = New System.Drawing.Point(482, 257)
+        Me.popPortNumber.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
+        Me.popPortNumber.Name = "popPortNumber"
+        Me.popPortNumber.ReadOnly = True
+        Me.popPortNumber.Size = New System.Drawing.Size(51, 23)
+        Me.popPortNumber.TabIndex = 173
+        Me.popPortNumber.Value = New Decimal(New Integer() {110, 0, 0, 0})
+        '
+        'PopHostTextBox
+        '
+        Me.PopHostTextBox.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopServerName", True))
+        Me.PopHostTextBox.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PopHostTextBox.Location = New System.Drawing.Point(482, 169)
+        Me.PopHostTextBox.Name = "PopHostTextBox"
+        Me.PopHostTextBox.ReadOnly = True
+        Me.PopHostTextBox.Size = New System.Drawing.Size(225, 23)
+        Me.PopHostTextBox.TabIndex = 172
+        '
+        'AcceptEmailFromTextBox
+        '
+        Me.AcceptEmailFromTextBox.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popEmailFilter", True))
+        Me.AcceptEmailFromTextBox.Location = New System.Drawing.Point(482, 286)
+        Me.AcceptEmailFromTextBox.Name = "AcceptEmailFromTextBox"
+        Me.AcceptEmailFromTextBox.ReadOnly = True
+        Me.AcceptEmailFromTextBox.Size = New System.Drawing.Size(225, 23)
+        Me.AcceptEmailFromTextBox.TabIndex = 170
+        '
+        'SubjectFilterTextBox
+        '
+        Me.SubjectFilterTextBox.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popSubjectFilter", True))
+        Me.SubjectFilterTextBox.Location = New System.Drawing.Point(482, 318)
+        Me.SubjectFilterTextBox.Name = "SubjectFilterTextBox"
+        Me.SubjectFilterTextBox.ReadOnly = True
+        Me.SubjectFilterTextBox.Size = New System.Drawing.Size(225, 23)
+        Me.SubjectFilterTextBox.TabIndex = 171
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(408, 15)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(112, 15)
+        Me.Label2.TabIndex = 123
+        Me.Label2.Text = "Incident Import Log"
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(14, 15)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(80, 15)
+        Me.Label3.TabIndex = 122
+        Me.Label3.Text = "Progress Log"
+        '
+        'PictureBox2
+        '
+        Me.PictureBox2.Image = CType(resources.GetObject("PictureBox2.Image"), System.Drawing.Image)
+        Me.PictureBox2.Location = New System.Drawing.Point(871, 255)
+        Me.PictureBox2.Name = "PictureBox2"
+        Me.PictureBox2.Size = New System.Drawing.Size(222, 121)
+        Me.PictureBox2.SizeMode = System.Windows.Forms.PictureBoxSizeMode.Zoom
+        Me.PictureBox2.TabIndex = 82
+        Me.PictureBox2.TabStop = False
+        '
+        'LogListBox
+        '
+        Me.LogListBox.FormattingEnabled = True
+        Me.LogListBox.HorizontalScrollbar = True
+        Me.LogListBox.ItemHeight = 16
+        Me.LogListBox.Location = New System.Drawing.Point(17, 33)
+        Me.LogListBox.Name = "LogListBox"
+        Me.LogListBox.Size = New System.Drawing.Size(376, 404)
+        Me.LogListBox.TabIndex = 13
+        Me.LogListBox.TabStop = False
+        '
+        'Label8
+        '
+        Me.Label8.AutoSize = True
+        Me.Label8.Location = New System.Drawing.Point(868, 181)
+        Me.Label8.Name = "Label8"
+        Me.Label8.Size = New System.Drawing.Size(154, 16)
+        Me.Label8.TabIndex = 35
+        Me.Label8.Text = "Number of deleted email:"
+        '
+        'ParseIncidentButton
+        '
+        Me.ParseIncidentButton.Location = New System.Drawing.Point(871, 65)
+        Me.ParseIncidentButton.Name = "ParseIncidentButton"
+        Me.ParseIncidentButton.Size = New System.Drawing.Size(222, 23)
+        Me.ParseIncidentButton.TabIndex = 36
+        Me.ParseIncidentButton.TabStop = False
+        Me.ParseIncidentButton.Text = "&Parse Incident"
+        Me.ParseIncidentButton.UseVisualStyleBackColor = True
+        Me.ParseIncidentButton.Visible = False
+        '
+        'InboxCountTextBox
+        '
+        Me.InboxCountTextBox.Location = New System.Drawing.Point(1025, 126)
+        Me.InboxCountTextBox.Name = "InboxCountTextBox"
+        Me.InboxCountTextBox.Size = New System.Drawing.Size(68, 23)
+        Me.InboxCountTextBox.TabIndex = 30
+        Me.InboxCountTextBox.TabStop = False
+        Me.InboxCountTextBox.Text = "0"
+        '
+        'UnknowSenderCountTextBox
+        '
+        Me.UnknowSenderCountTextBox.Location = New System.Drawing.Point(1025, 178)
+        Me.UnknowSenderCountTextBox.Name = "UnknowSenderCountTextBox"
+        Me.UnknowSenderCountTextBox.Size = New System.Drawing.Size(68, 23)
+        Me.UnknowSenderCountTextBox.TabIndex = 34
+        Me.UnknowSenderCountTextBox.TabStop = False
+        Me.UnknowSenderCountTextBox.Text = "0"
+        '
+        'GetMailButton
+        '
+        Me.GetMailButton.BackColor = System.Drawing.Color.Lime
+        Me.GetMailButton.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.GetMailButton.Location = New System.Drawing.Point(871, 33)
+        Me.GetMailButton.Name = "GetMailButton"
+        Me.GetMailButton.RightToLeft = System.Windows.Forms.RightToLeft.No
+        Me.GetMailButton.Size = New System.Drawing.Size(222, 26)
+        Me.GetMailButton.TabIndex = 15
+        Me.GetMailButton.Text = "&Import Incidents"
+        Me.GetMailButton.UseVisualStyleBackColor = False
+        '
+        'NumberOfProcessedTextBox
+        '
+        Me.NumberOfProcessedTextBox.Location = New System.Drawing.Point(1025, 152)
+        Me.NumberOfProcessedTextBox.Name = "NumberOfProcessedTextBox"
+        Me.NumberOfProcessedTextBox.Size = New System.Drawing.Size(68, 23)
+        Me.NumberOfProcessedTextBox.TabIndex = 31
+        Me.NumberOfProcessedTextBox.TabStop = False
+        Me.NumberOfProcessedTextBox.Text = "0"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(838, 129)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(184, 16)
+        Me.Label1.TabIndex = 33
+        Me.Label1.Text = "Number of unproccesed email:"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(868, 155)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(155, 16)
+        Me.Label4.TabIndex = 32
+        Me.Label4.Text = "Number proccesed email:"
+        '
+        'TabPage2
+        '
+        Me.TabPage2.AutoScroll = True
+        Me.TabPage2.BackColor = System.Drawing.Color.LightSteelBlue
+        Me.TabPage2.Controls.Add(Me.Label7)
+        Me.TabPage2.Controls.Add(Me.PasswordTextBox2)
+        Me.TabPage2.Controls.Add(Me.Label9)
+        Me.TabPage2.Controls.Add(Me.UserextBox2)
+        Me.TabPage2.Controls.Add(Me.PortNumber2)
+        Me.TabPage2.Controls.Add(Me.Label10)
+        Me.TabPage2.Controls.Add(Me.Label12)
+        Me.TabPage2.Controls.Add(Me.Label13)
+        Me.TabPage2.Controls.Add(Me.PopServerNameTextBox2)
+        Me.TabPage2.Controls.Add(Me.FromTextBox2)
+        Me.TabPage2.Controls.Add(Me.SubjectFilterTextBox2)
+        Me.TabPage2.Controls.Add(Me.Label17)
+        Me.TabPage2.Controls.Add(Me.Label18)
+        Me.TabPage2.Controls.Add(Me.RawIncidentListBox)
+        Me.TabPage2.Location = New System.Drawing.Point(4, 25)
+        Me.TabPage2.Name = "TabPage2"
+        Me.TabPage2.Padding = New System.Windows.Forms.Padding(3)
+        Me.TabPage2.Size = New System.Drawing.Size(1109, 461)
+        Me.TabPage2.TabIndex = 1
+        Me.TabPage2.Text = "Setup"
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label7.Location = New System.Drawing.Point(746, 150)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(72, 16)
+        Me.Label7.TabIndex = 219
+        Me.Label7.Text = "Password :"
+        '
+        'PasswordTextBox2
+        '
+        Me.PasswordTextBox2.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopPassword", True))
+        Me.PasswordTextBox2.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PasswordTextBox2.Location = New System.Drawing.Point(824, 147)
+        Me.PasswordTextBox2.Name = "PasswordTextBox2"
+        Me.PasswordTextBox2.PasswordChar = Global.Microsoft.VisualBasic.ChrW(42)
+        Me.PasswordTextBox2.ReadOnly = True
+        Me.PasswordTextBox2.Size = New System.Drawing.Size(225, 23)
+        Me.PasswordTextBox2.TabIndex = 218
+        '
+        'Label9
+        '
+        Me.Label9.AutoSize = True
+        Me.Label9.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label9.Location = New System.Drawing.Point(715, 121)
+        Me.Label9.Name = "Label9"
+        Me.Label9.Size = New System.Drawing.Size(103, 16)
+        Me.Label9.TabIndex = 220
+        Me.Label9.Text = "E-mail Address :"
+        '
+        'UserextBox2
+        '
+        Me.UserextBox2.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopEmailAddress", True))
+        Me.UserextBox2.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.UserextBox2.Location = New System.Drawing.Point(824, 118)
+        Me.UserextBox2.Name = "UserextBox2"
+        Me.UserextBox2.ReadOnly = True
+        Me.UserextBox2.Size = New System.Drawing.Size(225, 23)
+        Me.UserextBox2.TabIndex = 217
+        '
+        'PortNumber2
+        '
+        Me.PortNumber2.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.FireStationBindingSource, "popPortNumber", True))
+        Me.PortNumber2.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PortNumber2.Location = New System.Drawing.Point(824, 177)
+        Me.PortNumber2.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
+        Me.PortNumber2.Name = "PortNumber2"
+        Me.PortNumber2.ReadOnly = True
+        Me.PortNumber2.Size = New System.Drawing.Size(51, 23)
+        Me.PortNumber2.TabIndex = 213
+        Me.PortNumber2.Value = New Decimal(New Integer() {110, 0, 0, 0})
+        '
+        'Label10
+        '
+        Me.Label10.AutoSize = True
+        Me.Label10.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label10.Location = New System.Drawing.Point(881, 179)
+        Me.Label10.Name = "Label10"
+        Me.Label10.Size = New System.Drawing.Size(158, 16)
+        Me.Label10.TabIndex = 215
+        Me.Label10.Text = "Default = 110   TSL = 995"
+        '
+        'Label12
+        '
+        Me.Label12.AutoSize = True
+        Me.Label12.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label12.Location = New System.Drawing.Point(695, 179)
+        Me.Label12.Name = "Label12"
+        Me.Label12.Size = New System.Drawing.Size(123, 16)
+        Me.Label12.TabIndex = 216
+        Me.Label12.Text = "POP Incoming Port :"
+        '
+        'Label13
+        '
+        Me.Label13.AutoSize = True
+        Me.Label13.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label13.Location = New System.Drawing.Point(657, 92)
+        Me.Label13.Name = "Label13"
+        Me.Label13.Size = New System.Drawing.Size(161, 16)
+        Me.Label13.TabIndex = 214
+        Me.Label13.Text = "POP Incoming Mail Server:"
+        '
+        'PopServerNameTextBox2
+        '
+        Me.PopServerNameTextBox2.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopServerName", True))
+        Me.PopServerNameTextBox2.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.PopServerNameTextBox2.Location = New System.Drawing.Point(824, 89)
+        Me.PopServerNameTextBox2.Name = "PopServerNameTextBox2"
+        Me.PopServerNameTextBox2.ReadOnly = True
+        Me.PopServerNameTextBox2.Size = New System.Drawing.Size(225, 23)
+        Me.PopServerNameTextBox2.TabIndex = 212
+        '
+        'FromTextBox2
+        '
+        Me.FromTextBox2.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popEmailFilter", True))
+        Me.FromTextBox2.Location = New System.Drawing.Point(824, 272)
+        Me.FromTextBox2.Name = "FromTextBox2"
+        Me.FromTextBox2.Size = New System.Drawing.Size(225, 23)
+        Me.FromTextBox2.TabIndex = 208
+        '
+        'SubjectFilterTextBox2
+        '
+        Me.SubjectFilterTextBox2.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popSubjectFilter", True))
+        Me.SubjectFilterTextBox2.Location = New System.Drawing.Point(824, 304)
+        Me.SubjectFilterTextBox2.Name = "SubjectFilterTextBox2"
+        Me.SubjectFilterTextBox2.Size = New System.Drawing.Size(225, 23)
+        Me.SubjectFilterTextBox2.TabIndex = 209
+        '
+        'Label17
+        '
+        Me.Label17.AutoSize = True
+        Me.Label17.Location = New System.Drawing.Point(673, 275)
+        Me.Label17.Name = "Label17"
+        Me.Label17.Size = New System.Drawing.Size(145, 16)
+        Me.Label17.TabIndex = 210
+        Me.Label17.Text = "Only accept email from:"
+        '
+        'Label18
+        '
+        Me.Label18.AutoSize = True
+        Me.Label18.Location = New System.Drawing.Point(708, 307)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(110, 16)
+        Me.Label18.TabIndex = 211
+        Me.Label18.Text = "Subject line filter:"
+        '
+        'RawIncidentListBox
+        '
+        Me.RawIncidentListBox.FormattingEnabled = True
+        Me.RawIncidentListBox.HorizontalScrollbar = True
+        Me.RawIncidentListBox.ItemHeight = 16
+        Me.RawIncidentListBox.Location = New System.Drawing.Point(15, 25)
+        Me.RawIncidentListBox.Name = "RawIncidentListBox"
+        Me.RawIncidentListBox.Size = New System.Drawing.Size(564, 420)
+        Me.RawIncidentListBox.TabIndex = 37
+        Me.RawIncidentListBox.TabStop = False
+        '
+        'FireStationTableAdapter
+        '
+        Me.FireStationTableAdapter.ClearBeforeFill = True
+        '
+        'TableAdapterManager
+        '
+        Me.TableAdapterManager.AttendanceTableAdapter = Nothing
+        Me.TableAdapterManager.BackupDataSetBeforeUpdate = False
+        Me.TableAdapterManager.FireStationTableAdapter = Me.FireStationTableAdapter
+        Me.TableAdapterManager.IncidentAttendanceTableAdapter = Nothing
+        Me.TableAdapterManager.IncidentsTableAdapter = Nothing
+        Me.TableAdapterManager.RegisteredComputersTableAdapter = Nothing
+        Me.TableAdapterManager.UpdateOrder = Attendance_Demon.DataDemonDataSetTableAdapters.TableAdapterManager.UpdateOrderOption.InsertUpdateDelete
+        '
+        'frmErie_Importer
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 16.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(1170, 546)
+        Me.Controls.Add(Me.TabControl1)
+        Me.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
+        Me.Name = "frmErie_Importer"
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Erie Importer"
+        Me.TabControl1.ResumeLayout(False)
+        Me.TabPage1.ResumeLayout(False)
+        Me.TabPage1.PerformLayout()
+        CType(Me.FireStationBindingSource, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DataDemonDataSet, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.popPortNumber, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.PictureBox2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.TabPage2.ResumeLayout(False)
+        Me.TabPage2.PerformLayout()
+        CType(Me.PortNumber2, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents IncidentListBox As System.Windows.Forms.ListBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents LogListBox As System.Windows.Forms.ListBox
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents ParseIncidentButton As System.Windows.Forms.Button
+    Friend WithEvents InboxCountTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents UnknowSenderCountTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents GetMailButton As System.Windows.Forms.Button
+    Friend WithEvents NumberOfProcessedTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents RawIncidentListBox As System.Windows.Forms.ListBox
+    Friend WithEvents DataDemonDataSet As Attendance_Demon.DataDemonDataSet
+    Friend WithEvents FireStationBindingSource As System.Windows.Forms.BindingSource
+    Friend WithEvents FireStationTableAdapter As Attendance_Demon.DataDemonDataSetTableAdapters.FireStationTableAdapter
+    Friend WithEvents TableAdapterManager As Attendance_Demon.DataDemonDataSetTableAdapters.TableAdapterManager
+    Friend WithEvents PasswordTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents UserNameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents popPortNumber As System.Windows.Forms.NumericUpDown
+    Friend WithEvents PopHostTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents AcceptEmailFromTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents SubjectFilterTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents PasswordTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents UserextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents PortNumber2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents PopServerNameTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents FromTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents SubjectFilterTextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+End Class
