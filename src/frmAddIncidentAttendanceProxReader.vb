@@ -172,8 +172,8 @@ Public Class frmAddIncidentAttendanceProxReader
                     ' the text is exactly 4 characters long.
                     CardNumberTextBox.Text = ownerID
 
-                    ' The timer stays off until addAttendance turns it back on, so one held card
-                    ' is not read again.
+                    ' The timer stays off until addAttendance, or LookupMember after an unknown
+                    ' card, turns it back on, so one held card is not read again.
                     RFIDreadTimer.Enabled = False
 
                     LookupMember()
@@ -238,6 +238,7 @@ Public Class frmAddIncidentAttendanceProxReader
                 MemberTextBox.Text = String.Empty
                 lblCardReader.Text = "Swipe card or fob now"
                 tblAlarmsDataGridView.Enabled = True
+                RFIDreadTimer.Enabled = True
             End If
             MySQLreader1.Close()
             MySQLconnection1.Close()
@@ -277,7 +278,7 @@ Public Class frmAddIncidentAttendanceProxReader
             ' still resets the fields. An empty incident ID makes CInt throw, and that error is
             ' shown by the catch.
             If CInt(IncidentAttendanceTableAdapter1.CheckRecordExists(CInt(IncidentID), CInt(GlobalCustomerID), CInt(GlobalMemberID)).Value) = 0 Then
-                IncidentAttendanceTableAdapter1.InsertAttendance(CInt(GlobalCustomerID), CInt(IncidentID), CInt(GlobalMemberID), IDNumber, IncidentNFIRS, Apparatus, Possition, CreationDate, UserName, Maintenance)
+                IncidentAttendanceTableAdapter1.InsertAttendance(CInt(GlobalCustomerID), CInt(IncidentID), CInt(GlobalMemberID), IncidentNFIRS, IDNumber, Apparatus, Possition, CreationDate, UserName, Maintenance)
                 CountAttendance()
             End If
         Catch ex As Exception

@@ -70,6 +70,7 @@ Public Class frmErie_Importer
          End If
          TestDatabaseConnection()
          GetMaxIncidentNumber()
+         LoadStation()
       Catch ex As Exception
          MessageBox.Show(ex.Message, "Load Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
       End Try

@@ -66,6 +66,7 @@ Public Class frmIncidentImporter_ADI
             RegisteredComputersTableAdapter.Fill(DataDemonDataSet.RegisteredComputers, GlobalCustomerID, MainMenu.cpu_ids, MainMenu.myMachineName)
             ' The Import button stays disabled unless this MySQL test succeeds.
             TestDatabaseConnection()
+            LoadStation()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Load Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             Me.Cursor = Cursors.Default

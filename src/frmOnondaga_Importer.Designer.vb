@@ -70,6 +70,8 @@ Partial Class frmOnondaga_Importer
         Me.Label4 = New System.Windows.Forms.Label()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.FireStationBindingSource = New System.Windows.Forms.BindingSource(Me.components)
+        Me.DataDemonDataSet = New Attendance_Demon.DataDemonDataSet()
+        Me.FireStationTableAdapter = New Attendance_Demon.DataDemonDataSetTableAdapters.FireStationTableAdapter()
         Label14 = New System.Windows.Forms.Label()
         Label15 = New System.Windows.Forms.Label()
         Me.TabPage2.SuspendLayout()
@@ -594,6 +596,7 @@ Partial Class frmOnondaga_Importer
         'FireStationBindingSource
         '
         Me.FireStationBindingSource.DataMember = "FireStation"
+        Me.FireStationBindingSource.DataSource = Me.DataDemonDataSet
         '
         'frmOnondaga_Importer
         '
@@ -668,4 +671,6 @@ Partial Class frmOnondaga_Importer
     Friend WithEvents Label4 As Label
     Friend WithEvents TabControl1 As TabControl
     Friend WithEvents FireStationBindingSource As BindingSource
+    Friend WithEvents DataDemonDataSet As Attendance_Demon.DataDemonDataSet
+    Friend WithEvents FireStationTableAdapter As Attendance_Demon.DataDemonDataSetTableAdapters.FireStationTableAdapter
 End Class

@@ -60,6 +60,7 @@ Public Class frmOnondaga_Importer
             RawIncidentListBox.Items.Clear()
             ' Set before GetMailButton_Click creates any Pop3 object.
             MailBee.Global.LicenseKey = "YOUR-MAILBEE-LICENSE-KEY"
+            Me.FireStationTableAdapter.Fill(Me.DataDemonDataSet.FireStation, CInt(GlobalCustomerID))
             GetMailButton.Visible = True
             TestDatabaseConnection()
 

@@ -5,10 +5,10 @@ Imports System.Threading
 Imports MySql.Data.MySqlClient
 
 ''' <summary>
-''' The test database (datademon_test, made by tests/run) and the program's settings pointed at it.
+''' The test database (TEST_DATABASE, made by tests/run) and the program's settings pointed at it.
 ''' </summary>
 Public Module Db
-    Public ReadOnly ConnectionString As String = "server=127.0.0.1;port=3306;user id=datademon;password=datademon;database=datademon_test;SslMode=None"
+    Public ReadOnly ConnectionString As String = "server=127.0.0.1;port=3306;user id=datademon;password=datademon;database=" & If(Environment.GetEnvironmentVariable("TEST_DATABASE"), "datademon_test") & ";SslMode=None"
 
     Private ReadOnly Tables() As String = {"Customers", "FireStation", "RegisteredComputers", "MemberInformation", "ApparatusList", "PossitionList", "City_ZipCodeList", "IncidentTypeListNFIRS", "Incidents", "IncidentAttendance", "AttendanceLink"}
 
@@ -137,5 +137,36 @@ Public Module Ui
     ''' <summary>The program's default form instances (My.Forms).</summary>
     Friend Function Forms() As Attendance_Demon.My.MyProject.MyForms
         Return Attendance_Demon.My.MyProject.Forms
+    End Function
+End Module
+
+''' <summary>
+''' The mail server that tests/run starts: user fire, password secret, messages put straight into
+''' its maildir.
+''' </summary>
+Public Module Mail
+    Public ReadOnly PopPort As Integer = CInt(If(Environment.GetEnvironmentVariable("TEST_POP_PORT"), "11110"))
+    Public ReadOnly ImapPort As Integer = CInt(If(Environment.GetEnvironmentVariable("TEST_IMAP_PORT"), "11143"))
+    Private ReadOnly Maildir As String = Environment.GetEnvironmentVariable("TEST_MAILDIR")
+
+    ''' <summary>Empties the mailbox.</summary>
+    Public Sub Clear()
+        For Each folder In {"new", "cur"}
+            For Each file In Directory.GetFiles(Path.Combine(Maildir, folder))
+                IO.File.Delete(file)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>Delivers one message (headers, blank line, body).</summary>
+    Public Sub Deliver(message As String)
+        Dim name = Guid.NewGuid().ToString("N") & ".test"
+        IO.File.WriteAllText(Path.Combine(Maildir, "tmp", name), message.Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf))
+        IO.File.Move(Path.Combine(Maildir, "tmp", name), Path.Combine(Maildir, "new", name))
+    End Sub
+
+    ''' <summary>Number of messages in the mailbox.</summary>
+    Public Function Count() As Integer
+        Return Directory.GetFiles(Path.Combine(Maildir, "new")).Length + Directory.GetFiles(Path.Combine(Maildir, "cur")).Length
     End Function
 End Module
