@@ -32,7 +32,7 @@ CREATE TABLE IF NOT EXISTS RegisteredComputers (
   FDID VARCHAR(10) NULL,
   StationPhotoPath VARCHAR(255) NULL,
   AdiPath VARCHAR(255) NULL,
-  LastConnection DATETIME NULL,
+  LastConnection DATETIME(6) NULL,
   MachineName VARCHAR(255) NULL,
   MachineUser VARCHAR(255) NULL,
   AuthorizedBy VARCHAR(255) NULL,
@@ -114,7 +114,7 @@ CREATE TABLE IF NOT EXISTS IncidentAttendance (
   IdNumber VARCHAR(255) NULL,
   ApparatusName VARCHAR(255) NULL,
   Position VARCHAR(255) NULL,
-  `TimeStamp` DATETIME NULL,
+  `TimeStamp` DATETIME(6) NULL,
   UserName VARCHAR(255) NULL,
   OmitFromLosap BIT(1) NULL
 );
