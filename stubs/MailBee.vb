@@ -1,9 +1,7 @@
 ' A stand-in for the MailBee mail library (an outside library not served by NuGet), written from
 ' its callers in this project (the importer forms), handing on to MailKit for the real POP3 and
 ' IMAP work (plain text, no TLS). Only the members the forms call are declared.
-Imports System.Collections.Generic
 Imports System.IO
-Imports System.Linq
 Imports MailKit
 Imports MailKit.Security
 Imports MimeKit

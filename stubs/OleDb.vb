@@ -11,7 +11,6 @@
 ' updated through another connection before the reader is closed.
 Option Strict On
 
-Imports System.Collections.Generic
 Imports System.IO
 Imports System.Text.RegularExpressions
 Imports Mono.Data.Sqlite
