@@ -17,7 +17,6 @@ Namespace My
         End Property
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
-         Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.ConnectionString), _
          Global.System.Configuration.DefaultSettingValueAttribute("server=127.0.0.1;port=3306;user id=datademon;password=datademon;database=datademon;SslMode=None")> _
         Public ReadOnly Property DataDemonDatabaseConnectionString() As String
             Get
