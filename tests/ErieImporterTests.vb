@@ -143,4 +143,205 @@ Public Class ErieImporterTests
         Assert.Equal("NY", row("MyState"))
         Assert.Equal(1, CInt(row("Customers_CustomerID")))
     End Sub
+
+    <Fact>
+    Public Sub ErieRejectsOtherSendersSubjectsAndNonIncidentsAndReadsAtMost25()
+        Prepare("Erie_Importer", "127.0.0.1", Mail.PopPort, "Dispatch")
+        Mail.Deliver(Message(Sender, "Erie Dispatch", "TEST PAGE ONLY" & vbLf & "NO CALL HERE" & vbLf))
+        Mail.Deliver(Message(Sender, "Erie Dispatch", ErieBody("STRUCTURE FIRE 2ND ALERT")))
+        Mail.Deliver(Message(Sender, "Weekly Report", ErieBody("ALARM")))
+        Mail.Deliver(Message("someone@else.test", "Erie Dispatch", ErieBody("ALARM")))
+        Dim first As List(Of String) = Nothing, second As List(Of String) = Nothing
+        Dim left As String = Nothing, rejected As String = Nothing
+        Ui.Run(Sub()
+                   InImporter("frmErie_Importer",
+                              Sub(f)
+                                  Dim erie = DirectCast(f, Attendance_Demon.frmErie_Importer)
+                                  erie.GetMailButton.PerformClick()
+                                  first = Items(erie.LogListBox)
+                                  ' 26 messages: one click reads 25 and leaves one for the next.
+                                  For i = 1 To 26
+                                      Mail.Deliver(Message("someone@else.test", "Erie Dispatch", ErieBody("ALARM")))
+                                  Next
+                                  erie.GetMailButton.PerformClick()
+                                  second = Items(erie.LogListBox)
+                                  left = erie.InboxCountTextBox.Text
+                                  rejected = erie.UnknowSenderCountTextBox.Text
+                              End Sub)
+               End Sub)
+        Assert.Contains("This is not an incident", first)
+        Assert.Contains("2ND ALERT Skipping Import", first)
+        Assert.Contains("Incorrect Subject..Email Deleted", first)
+        Assert.Contains("Unknown Sender..Email Deleted", first)
+        Assert.DoesNotContain("Database updated successfully", first)
+        Assert.Equal(25, second.Where(Function(l) l = "Unknown Sender..Email Deleted").Count())
+        Assert.Equal("1", left)
+        Assert.Equal("25", rejected)
+        Assert.Equal(1, Mail.Count())
+        Assert.Equal(0, Incidents().Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub CharmsGetMailOverPop3InsertsTheReportOnceAndSkipsItsDuplicate()
+        Prepare("Erie_CHARMS_Importer", "127.0.0.1", Mail.PopPort, "CHARMS")
+        Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25012345")))
+        Mail.Deliver(Message("someone@else.test", "CHARMS Close Out", CharmsBody("25012399")))
+        Dim log As List(Of String) = Nothing, again As List(Of String) = Nothing, listed As List(Of String) = Nothing
+        Ui.Run(Sub()
+                   InImporter("frmErie_CHARMS_Importer",
+                              Sub(f)
+                                  Dim charms = DirectCast(f, Attendance_Demon.frmErie_CHARMS_Importer)
+                                  ' Settings load: every bound box shows the FireStation row.
+                                  Assert.Equal("127.0.0.1", charms.PopHostTextBox.Text)
+                                  Assert.Equal(Mail.PopPort, CInt(charms.popPortNumber.Value))
+                                  Assert.Equal("secret", charms.PasswordTextBox.Text)
+                                  Assert.Equal("CHARMS", charms.SubjectLineFilterTextBox.Text)
+                                  Assert.Equal("E1,E2", charms.FireApparatusTextBox.Text)
+                                  Assert.Equal("A1", charms.EmsApparatusTextBox.Text)
+                                  Assert.Equal("14", charms.FireIDTextBox.Text)
+                                  Assert.Equal("1499", charms.EmsIDTextBox.Text)
+                                  Assert.Equal(3, CInt(charms.FireOffset.Value))
+                                  Assert.Equal(4, CInt(charms.EmsOffset.Value))
+                                  Assert.Contains("Database Connection Successful", Items(charms.LogListBox))
+                                  Assert.True(charms.GetMailButton.Enabled AndAlso charms.GetMailButton.Visible)
+                                  charms.GetMailButton.PerformClick()
+                                  log = Items(charms.LogListBox)
+                                  listed = Items(charms.IncidentListBox)
+                                  Assert.Equal("1", charms.NumberOfProcessedTextBox.Text)
+                                  Assert.Equal("1", charms.UnknowSenderCountTextBox.Text)
+                                  ' The same report again is read and deleted, but adds no row.
+                                  Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25012345")))
+                                  charms.GetMailButton.PerformClick()
+                                  again = Items(charms.LogListBox)
+                              End Sub)
+               End Sub)
+        Assert.Contains("Data Demon: Incident import complete", Ui.Messages)
+        Assert.Contains("Unknown Sender..Email Deleted", log)
+        Assert.Contains("Database updated successfully", log)
+        Assert.Contains("Local Incident Number: 25012345", listed)
+        Assert.Contains("Duplicate Incident NOT imported", again)
+        Assert.Equal(0, Mail.Count())
+        Assert.Contains("Complaint #25012345", File.ReadAllText(MessageFile))
+        Dim rows = Incidents()
+        Assert.Equal(1, rows.Rows.Count)
+        Dim row = rows.Rows(0)
+        Assert.Equal(2500001, CInt(row("IncidentNFIRS")))
+        Assert.Equal("25012345", row("LocalIncidentNumber"))
+        Assert.Equal("STRUCTURE FIRE", row("IncidentDescription"))
+        Assert.Equal(Date.Today, CDate(row("DispatchDateNFIRS")))
+        Assert.Equal("14:05", row("DispatchTimeNFIRS"))
+        Assert.Equal(Date.Today, CDate(row("EnrouteDateNFIRS")))
+        Assert.Equal("14:08", row("EnrouteTimeNFIRS"))
+        Assert.Equal(Date.Today, CDate(row("OnSceneDateNFIRS")))
+        Assert.Equal("14:15", row("OnsceneTimeNFIRS"))
+        Assert.Equal(Date.Today, CDate(row("CloseDateNFIRS")))
+        Assert.Equal("15:02", row("CloseTimeNFIRS"))
+        Assert.Equal("45", row("LocNumberPost"))
+        Assert.Equal("N", row("LocPrefix"))
+        Assert.Equal("MAIN", row("LocStreetName"))
+        Assert.Equal("ST", row("LocStreetType"))
+        Assert.Equal("3B", row("Appartment"))
+        Assert.Equal("LANCASTER", row("City"))
+        Assert.Equal("14086", row("ZipCode"))
+        Assert.Equal("12345", row("MyFDIDNumber"))
+        Assert.Equal("NY", row("MyState"))
+    End Sub
+
+    <Fact>
+    Public Sub CharmsGetMailOverImapInsertsTheReportAndReadsAtMost25()
+        ' A server name holding "IMAP" takes the IMAP branch; imap.localhost is this machine.
+        Prepare("Erie_CHARMS_Importer", "imap.localhost", Mail.ImapPort, "CHARMS")
+        Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25000777")))
+        Mail.Deliver(Message("someone@else.test", "CHARMS Close Out", CharmsBody("25000778")))
+        Dim log As List(Of String) = Nothing, rejected As String = Nothing, left As String = Nothing
+        Ui.Run(Sub()
+                   InImporter("frmErie_CHARMS_Importer",
+                              Sub(f)
+                                  Dim charms = DirectCast(f, Attendance_Demon.frmErie_CHARMS_Importer)
+                                  charms.GetMailButton.PerformClick()
+                                  log = Items(charms.LogListBox)
+                                  Assert.Equal(0, Mail.Count())
+                                  For i = 1 To 26
+                                      Mail.Deliver(Message(Sender, "Weekly Report", CharmsBody("25000779")))
+                                  Next
+                                  charms.GetMailButton.PerformClick()
+                                  rejected = charms.UnknowSenderCountTextBox.Text
+                                  left = charms.InboxCountTextBox.Text
+                              End Sub)
+               End Sub)
+        Assert.Contains("Connection Successful", log)
+        Assert.Contains("Unknown Sender..Email Deleted", log)
+        Assert.Contains("Database updated successfully", log)
+        Assert.Equal("25", rejected)
+        Assert.Equal("1", left)
+        Assert.Equal(1, Mail.Count())
+        Dim rows = Incidents()
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal("25000777", rows.Rows(0)("LocalIncidentNumber"))
+        Assert.Equal(2500001, CInt(rows.Rows(0)("IncidentNFIRS")))
+        Assert.Equal("14:05", rows.Rows(0)("DispatchTimeNFIRS"))
+        Assert.Equal("MAIN", rows.Rows(0)("LocStreetName"))
+    End Sub
+
+    <Fact>
+    Public Sub CharmsRejectsOtherSendersSubjectsAndNonReports()
+        Prepare("Erie_CHARMS_Importer", "127.0.0.1", Mail.PopPort, "CHARMS")
+        Mail.Deliver(Message(Sender, "CHARMS Notice", "SYSTEM MAINTENANCE TONIGHT" & vbLf & "NO REPORT" & vbLf))
+        Mail.Deliver(Message(Sender, "Weekly Report", CharmsBody("25000001")))
+        Mail.Deliver(Message("someone@else.test", "CHARMS Close Out", CharmsBody("25000002")))
+        Dim log As List(Of String) = Nothing
+        Ui.Run(Sub()
+                   InImporter("frmErie_CHARMS_Importer",
+                              Sub(f)
+                                  Dim charms = DirectCast(f, Attendance_Demon.frmErie_CHARMS_Importer)
+                                  charms.GetMailButton.PerformClick()
+                                  log = Items(charms.LogListBox)
+                                  Assert.Equal("2", charms.UnknowSenderCountTextBox.Text)
+                              End Sub)
+               End Sub)
+        Assert.Contains("This incident is not the close", log)
+        Assert.Contains("Incorrect Subject..Email Deleted", log)
+        Assert.Contains("Unknown Sender..Email Deleted", log)
+        Assert.DoesNotContain("Database updated successfully", log)
+        Assert.Equal(0, Mail.Count())
+        Assert.Equal(0, Incidents().Rows.Count)
+    End Sub
+
+    ''' <summary>Admin mode: Parse re-reads the saved message and the attendance list shows the new row.</summary>
+    Private Shared Sub AdminParse(importer As String, formName As String, savedBody As String)
+        Prepare(importer, "127.0.0.1", Mail.PopPort, "Admin")
+        Directory.CreateDirectory(DataFolder)
+        File.WriteAllText(MessageFile, savedBody.Replace(vbLf, vbCrLf))
+        Dim before As Integer = -1, after As Integer = -1
+        Ui.Run(Sub()
+                   InImporter(formName,
+                              Sub(f)
+                                  Dim getMail = DirectCast(f.Controls.Find("GetMailButton", True)(0), Button)
+                                  Dim parse = DirectCast(f.Controls.Find("ParseIncidentButton", True)(0), Button)
+                                  Assert.False(getMail.Visible)
+                                  Assert.True(parse.Visible)
+                                  Dim grid = Ui.Forms().frmAddIncidentAttendanceProxReader.tblAlarmsDataGridView
+                                  before = grid.RowCount
+                                  parse.PerformClick()
+                                  after = grid.RowCount
+                              End Sub)
+               End Sub)
+        Assert.Equal(0, before)
+        Assert.Equal(1, after)
+        Dim rows = Incidents()
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal("STRUCTURE FIRE", rows.Rows(0)("IncidentDescription"))
+        Assert.Equal("MAIN", rows.Rows(0)("LocStreetName"))
+        Assert.Equal("12345", rows.Rows(0)("MyFDIDNumber"))
+    End Sub
+
+    <Fact>
+    Public Sub ErieAdminParseReparsesTheSavedMessage()
+        AdminParse("Erie_Importer", "frmErie_Importer", ErieBody("STRUCTURE FIRE"))
+    End Sub
+
+    <Fact>
+    Public Sub CharmsAdminParseReparsesTheSavedMessage()
+        AdminParse("Erie_CHARMS_Importer", "frmErie_CHARMS_Importer", CharmsBody("25012345"))
+    End Sub
 End Class
