@@ -21,8 +21,8 @@ CREATE TABLE IF NOT EXISTS FireStation (
   EmsApparatus VARCHAR(255) NULL,
   CountyID VARCHAR(45) NULL,
   EmsID VARCHAR(45) NULL,
-  `Fire Offset` INT NULL,
-  `EMS Offset` INT NULL
+  `Fire Offset` INT NULL DEFAULT 0,
+  `EMS Offset` INT NULL DEFAULT 0
 );
 
 CREATE TABLE IF NOT EXISTS RegisteredComputers (

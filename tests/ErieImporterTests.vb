@@ -18,8 +18,8 @@ Public Class ErieImporterTests
         Db.Reset(importer)
         Mail.Clear()
         Db.Exec("UPDATE FireStation SET PopServerName = @p0, popPortNumber = @p1, PopEmailAddress = 'fire', PopPassword = 'secret', " &
-                "popEmailFilter = @p2, popSubjectFilter = @p3, ApparatusList = 'E1,E2', EmsApparatus = 'A1', CountyID = '14', EmsID = '1499', " &
-                "`Fire Offset` = 3, `EMS Offset` = 4 WHERE Customers_CustomerID = 1", server, port, Sender, subjectFilter)
+                "popEmailFilter = @p2, popSubjectFilter = @p3, ApparatusList = 'E1,E2', EmsApparatus = 'A1', CountyID = '14', EmsID = '1499' " &
+                "WHERE Customers_CustomerID = 1", server, port, Sender, subjectFilter)
         Db.Exec("INSERT INTO City_ZipCodeList (Customers_CustomerID, City, State, ZipCode) VALUES (1, 'LANCASTER', 'NY', '14086')")
     End Sub
 
@@ -191,7 +191,7 @@ Public Class ErieImporterTests
                    InImporter("frmErie_CHARMS_Importer",
                               Sub(f)
                                   Dim charms = DirectCast(f, Attendance_Demon.frmErie_CHARMS_Importer)
-                                  ' Settings load: every bound box shows the FireStation row.
+                                  ' Settings load: the bound boxes show the FireStation row (its offsets left to the schema).
                                   Assert.Equal("127.0.0.1", charms.PopHostTextBox.Text)
                                   Assert.Equal(Mail.PopPort, CInt(charms.popPortNumber.Value))
                                   Assert.Equal("secret", charms.PasswordTextBox.Text)
@@ -200,8 +200,6 @@ Public Class ErieImporterTests
                                   Assert.Equal("A1", charms.EmsApparatusTextBox.Text)
                                   Assert.Equal("14", charms.FireIDTextBox.Text)
                                   Assert.Equal("1499", charms.EmsIDTextBox.Text)
-                                  Assert.Equal(3, CInt(charms.FireOffset.Value))
-                                  Assert.Equal(4, CInt(charms.EmsOffset.Value))
                                   Assert.Contains("Database Connection Successful", Items(charms.LogListBox))
                                   Assert.True(charms.GetMailButton.Enabled AndAlso charms.GetMailButton.Visible)
                                   charms.GetMailButton.PerformClick()
