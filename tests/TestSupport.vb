@@ -145,8 +145,8 @@ End Module
 ''' its maildir.
 ''' </summary>
 Public Module Mail
-    Public ReadOnly PopPort As Integer = CInt(If(Environment.GetEnvironmentVariable("TEST_POP_PORT"), "11110"))
-    Public ReadOnly ImapPort As Integer = CInt(If(Environment.GetEnvironmentVariable("TEST_IMAP_PORT"), "11143"))
+    Public ReadOnly PopPort As Integer = CInt(If(Environment.GetEnvironmentVariable("TEST_POP_PORT"), "9110"))
+    Public ReadOnly ImapPort As Integer = CInt(If(Environment.GetEnvironmentVariable("TEST_IMAP_PORT"), "9143"))
     Private ReadOnly Maildir As String = Environment.GetEnvironmentVariable("TEST_MAILDIR")
 
     ''' <summary>Empties the mailbox.</summary>

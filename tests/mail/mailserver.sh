@@ -1,13 +1,13 @@
 #!/bin/bash
 # Starts or stops a private dovecot for the mail tests (see dovecot.conf beside this file):
-# POP3 127.0.0.1:$TEST_POP_PORT (11110), IMAP 127.0.0.1:$TEST_IMAP_PORT (11143), user fire,
+# POP3 127.0.0.1:$TEST_POP_PORT (9110), IMAP 127.0.0.1:$TEST_IMAP_PORT (9143), user fire,
 # password secret, maildir DIR/Maildir.
 # Usage: bash tests/mail/mailserver.sh start DIR | stop DIR
 # Put messages in by writing files into DIR/Maildir/new/.
 set -e
 [ -n "$2" ] || { echo "usage: $0 start|stop DIR" >&2; exit 2; }
 dir=$(realpath -m "$2")
-pop=${TEST_POP_PORT:-11110} imap=${TEST_IMAP_PORT:-11143}
+pop=${TEST_POP_PORT:-9110} imap=${TEST_IMAP_PORT:-9143}
 case "$1" in
 start)
   mkdir -p "$dir"/Maildir/{new,cur,tmp}
