@@ -78,7 +78,7 @@ CREATE TABLE IF NOT EXISTS Incidents (
   IncidentNFIRS INT NULL,
   LocalIncidentNumber VARCHAR(45) NULL,
   IncidentDescription VARCHAR(255) NULL,
-  IncidentTypeNFIRS VARCHAR(10) NULL,
+  IncidentTypeNFIRS VARCHAR(255) NULL,
   DispatchDateNFIRS DATE NULL,
   DispatchTimeNFIRS VARCHAR(20) NULL,
   EnrouteDateNFIRS DATE NULL,
@@ -104,6 +104,8 @@ CREATE TABLE IF NOT EXISTS Incidents (
   MyFDIDNumber VARCHAR(45) NULL,
   MyState VARCHAR(45) NULL
 );
+-- The ADI importer writes the NFIRS type's description here; widens a table made before.
+ALTER TABLE Incidents MODIFY IncidentTypeNFIRS VARCHAR(255) NULL;
 
 CREATE TABLE IF NOT EXISTS IncidentAttendance (
   IncidentAttendanceID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,

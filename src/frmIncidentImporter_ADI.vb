@@ -174,6 +174,9 @@ Public Class frmIncidentImporter_ADI
             Validate()
             RegisteredComputersBindingSource.EndEdit()
             TableAdapterManager.UpdateAll(DataDemonDataSet)
+            ' Under Mono the other bound box (AdiPathTextBox, read by the import) is not told of
+            ' the new value; this shows the saved path in both.
+            RegisteredComputersBindingSource.ResetBindings(False)
 
 
         Catch ex As Exception
