@@ -104,8 +104,6 @@ CREATE TABLE IF NOT EXISTS Incidents (
   MyFDIDNumber VARCHAR(45) NULL,
   MyState VARCHAR(45) NULL
 );
--- The ADI importer writes the NFIRS type's description here; widens a table made before.
-ALTER TABLE Incidents MODIFY IncidentTypeNFIRS VARCHAR(255) NULL;
 
 CREATE TABLE IF NOT EXISTS IncidentAttendance (
   IncidentAttendanceID INT NOT NULL AUTO_INCREMENT PRIMARY KEY,
