@@ -213,12 +213,14 @@ Public Class MailImporterTests
         Station("Oswego_Importer", server, port, "INCIDENT", "MX1,MX2", "MX", "", 5)
         Db.Exec("INSERT INTO City_ZipCodeList (Customers_CustomerID, City, State, ZipCode) VALUES (1, 'MEXICO', 'NY', '13114')")
         Mail.Deliver(Message(Sender, "INCIDENT #26MX00123", OswegoBody()))
+        Mail.Deliver(Message("stranger@elsewhere.example", "INCIDENT #26MX00999", OswegoBody().Replace("00123", "00999")))
         WithImporter("frmOswego_Importer", Sub()
                                                Dim f = Ui.Forms().frmOswego_Importer
                                                f.GetMailButton.PerformClick()
                                                Assert.Contains("Database updated successfully", Items(f.LogListBox))
                                                Assert.Contains("Incident Number: 2600128", Items(f.IncidentListBox))
-                                               Assert.Equal("1", f.NumberOfProcessedTextBox.Text)
+                                               Assert.Contains("Unknown Sender..Email Deleted", Items(f.LogListBox))
+                                               Assert.Equal({"1", "1", "0"}, {f.NumberOfProcessedTextBox.Text, f.UnknowSenderCountTextBox.Text, f.InboxCountTextBox.Text})
                                            End Sub)
         Assert.Contains("Data Demon: Incident import complete", Ui.Messages)
         Dim rows = Incidents()
@@ -242,12 +244,14 @@ Public Class MailImporterTests
     Private Shared Sub TompkinsGetMail(server As String, port As Integer)
         Station("Tompkins_Importer", server, port, "Dispatch", "E9,L9", "F", "M", 10)
         Mail.Deliver(Message(Sender, "Dispatch F26-00123", TompkinsBody()))
+        Mail.Deliver(Message("stranger@elsewhere.example", "Dispatch F26-00999", TompkinsBody().Replace("00123", "00999")))
         WithImporter("frmTompkins_Importer", Sub()
                                                  Dim f = Ui.Forms().frmTompkins_Importer
                                                  f.GetMailButton.PerformClick()
                                                  Assert.Contains("Database updated successfully", Items(f.LogListBox))
                                                  Assert.Contains("Incident Number: 2600133", Items(f.IncidentListBox))
-                                                 Assert.Equal("1", f.NumberOfProcessedTextBox.Text)
+                                                 Assert.Contains("Unknown Sender..Email Deleted", Items(f.LogListBox))
+                                                 Assert.Equal({"1", "1", "0"}, {f.NumberOfProcessedTextBox.Text, f.UnknowSenderCountTextBox.Text, f.InboxCountTextBox.Text})
                                              End Sub)
         Assert.Contains("Data Demon: Incident import complete", Ui.Messages)
         Dim rows = Incidents()
@@ -264,5 +268,140 @@ Public Class MailImporterTests
     <Fact>
     Public Sub TompkinsGetMailOverImapImportsTheBody()
         TompkinsGetMail(ImapHost, Mail.ImapPort)
+    End Sub
+
+    ' ---------- 3. Admin Parse ----------
+
+    Private Shared Sub AdminParse(importer As String, formName As String, body As String, apparatus As String, countyId As String,
+                                  emsId As String)
+        Station(importer, "127.0.0.1", Mail.PopPort, "Admin", apparatus, countyId, emsId)
+        File.WriteAllText(Path.Combine(DataFolder, "Incident_Message.txt"), body.Replace(vbLf, vbCrLf) & vbCrLf)
+        WithImporter(formName, Sub()
+                                   Dim f = Application.OpenForms(formName)
+                                   Dim getMail = f.Controls.Find("GetMailButton", True)(0), parse = DirectCast(f.Controls.Find("ParseIncidentButton", True)(0), Button)
+                                   Dim grid = Ui.Forms().frmAddIncidentAttendanceProxReader.tblAlarmsDataGridView
+                                   Dim before = grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow)
+                                   Assert.False(getMail.Visible)
+                                   Assert.True(parse.Visible)
+                                   parse.PerformClick()
+                                   Assert.Contains("Database updated successfully", Items(DirectCast(f.Controls.Find("LogListBox", True)(0), ListBox)))
+                                   Assert.Equal(0, before)
+                                   Assert.Equal("STRUCTURE FIRE", grid.Rows(0).Cells(3).Value)
+                                   Assert.Equal(Today, CDate(grid.Rows(0).Cells(0).Value))
+                               End Sub)
+        Assert.Equal(1, Incidents().Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub OswegoAdminParseReparsesTheSavedMessageAndRefreshesAttendance()
+        AdminParse("Oswego_Importer", "frmOswego_Importer", OswegoBody(), "MX1,MX2", "MX", "")
+        AssertIncident(Incidents().Rows(0), 2600123, "26MX00123", {"14:33", "14:35", "14:41", "15:20"}, "120", "N", "MAIN", "ST", "MEXICO")
+    End Sub
+
+    <Fact>
+    Public Sub TompkinsAdminParseReparsesTheSavedMessageAndRefreshesAttendance()
+        AdminParse("Tompkins_Importer", "frmTompkins_Importer", TompkinsBody(), "E9,L9", "F", "M")
+        AssertIncident(Incidents().Rows(0), 2600123, "F26-00123", {"14:33", "14:34", "14:41", "15:20"}, "215", "N", "TIOGA", "ST", "ITHACA")
+    End Sub
+
+    ' ---------- 4. a second delivery of the same incident ----------
+
+    <Fact>
+    Public Sub SecondDeliveryOfAnIncidentAddsNoSecondRow()
+        ' Onondaga: the duplicate check refuses the second copy.
+        Station("Onondaga_Importer", "127.0.0.1", Mail.PopPort, "Fire Call", "E141,R14", "34")
+        Mail.Deliver(Message(Sender, "Fire Call", "Report attached.", OnondagaReport()))
+        Mail.Deliver(Message(Sender, "Fire Call", "Report attached.", OnondagaReport()))
+        WithImporter("frmOnondaga_Importer", Sub()
+                                                 Dim f = Ui.Forms().frmOnondaga_Importer
+                                                 f.GetMailButton.PerformClick()
+                                                 Assert.Contains("Duplicate Incident NOT imported", Items(f.LogListBox))
+                                                 Assert.Equal("2", f.NumberOfProcessedTextBox.Text)
+                                             End Sub)
+        Assert.Equal(1, Incidents().Rows.Count)
+        Assert.Equal(0, Mail.Count())
+
+        ' Oswego and Tompkins: the second copy, now holding the units' clear time, updates the times.
+        Station("Oswego_Importer", "127.0.0.1", Mail.PopPort, "INCIDENT", "MX1,MX2", "MX")
+        Mail.Deliver(Message(Sender, "INCIDENT #26MX00123", OswegoBody(cleared:=False)))
+        WithImporter("frmOswego_Importer", Sub() Ui.Forms().frmOswego_Importer.GetMailButton.PerformClick())
+        Assert.Equal("", Incidents().Rows(0)("CloseTimeNFIRS"))
+        Mail.Deliver(Message(Sender, "INCIDENT #26MX00123", OswegoBody(cleared:=True)))
+        WithImporter("frmOswego_Importer", Sub()
+                                               Dim f = Ui.Forms().frmOswego_Importer
+                                               f.GetMailButton.PerformClick()
+                                               Assert.Contains("Times updated successfully", Items(f.LogListBox))
+                                           End Sub)
+        Assert.Equal(1, Incidents().Rows.Count)
+        Assert.Equal("15:20", Incidents().Rows(0)("CloseTimeNFIRS"))
+
+        Station("Tompkins_Importer", "127.0.0.1", Mail.PopPort, "Dispatch", "E9,L9", "F", "M")
+        Mail.Deliver(Message(Sender, "Dispatch F26-00123", TompkinsBody(completed:=False)))
+        WithImporter("frmTompkins_Importer", Sub() Ui.Forms().frmTompkins_Importer.GetMailButton.PerformClick())
+        Assert.Equal("", Incidents().Rows(0)("CloseTimeNFIRS"))
+        Mail.Deliver(Message(Sender, "Dispatch F26-00123", TompkinsBody(completed:=True)))
+        WithImporter("frmTompkins_Importer", Sub()
+                                                 Dim f = Ui.Forms().frmTompkins_Importer
+                                                 f.GetMailButton.PerformClick()
+                                                 Assert.Contains("Times updated successfully", Items(f.LogListBox))
+                                             End Sub)
+        Assert.Equal(1, Incidents().Rows.Count)
+        Assert.Equal("15:20", Incidents().Rows(0)("CloseTimeNFIRS"))
+    End Sub
+
+    ' ---------- error paths ----------
+
+    <Fact>
+    Public Sub ImportersDeleteWrongSubjectsAndSaveNothingFromNonIncidents()
+        Dim notAnIncident = "COUNTY 911 TEST MESSAGE" & vbLf & "This is a test of the paging system." & vbLf & "END"
+        Station("Onondaga_Importer", "127.0.0.1", Mail.PopPort, "Fire Call", "E141,R14", "34")
+        Mail.Deliver(Message(Sender, "Weekly notice", "Report attached.", OnondagaReport()))
+        Mail.Deliver(Message(Sender, "Fire Call", "Report attached.", notAnIncident))
+        WithImporter("frmOnondaga_Importer", Sub()
+                                                 Dim f = Ui.Forms().frmOnondaga_Importer
+                                                 f.GetMailButton.PerformClick()
+                                                 Assert.Contains("Incorrect Subject..Email Deleted", Items(f.LogListBox))
+                                                 Assert.Contains(Items(f.LogListBox), Function(x) x.StartsWith("ERROR READING INCIDENT NUMBER"))
+                                                 Assert.Equal({"1", "1"}, {f.NumberOfProcessedTextBox.Text, f.UnknowSenderCountTextBox.Text})
+                                             End Sub)
+        Assert.Equal(0, Incidents().Rows.Count)
+        Assert.Equal(0, Mail.Count())
+
+        Station("Oswego_Importer", "127.0.0.1", Mail.PopPort, "INCIDENT", "MX1,MX2", "MX")
+        Mail.Deliver(Message(Sender, "Road closure", OswegoBody()))
+        Mail.Deliver(Message(Sender, "INCIDENT notice", notAnIncident))
+        Mail.Deliver(Message(Sender, "INCIDENT #26PF00123", OswegoBody().Replace("MX", "PF")))
+        WithImporter("frmOswego_Importer", Sub()
+                                               Dim f = Ui.Forms().frmOswego_Importer
+                                               f.GetMailButton.PerformClick()
+                                               Dim log = Items(f.LogListBox)
+                                               Assert.Contains("Incorrect Subject..Email Deleted", log)
+                                               Assert.Contains("This email was not an incident", log)
+                                               Assert.Contains("INCIDENT DOES NOT CONTAIN AGENCY CODE", log)
+                                           End Sub)
+        Assert.Equal(0, Incidents().Rows.Count)
+        Assert.Equal(0, Mail.Count())
+
+        ' Tompkins: also stops at 25 messages a run; the rest wait for the next.
+        Station("Tompkins_Importer", "127.0.0.1", Mail.PopPort, "Dispatch", "E9,L9", "F")
+        Mail.Deliver(Message(Sender, "Road closure", TompkinsBody()))
+        Mail.Deliver(Message(Sender, "Dispatch notice", notAnIncident))
+        For i = 1 To 24
+            Mail.Deliver(Message("stranger@elsewhere.example", "Dispatch", TompkinsBody()))
+        Next
+        WithImporter("frmTompkins_Importer", Sub()
+                                                 Dim f = Ui.Forms().frmTompkins_Importer
+                                                 f.GetMailButton.PerformClick()
+                                                 Dim log = Items(f.LogListBox)
+                                                 Assert.Equal(25, log.Where(Function(x) x.StartsWith("From: ")).Count())
+                                                 Assert.Equal("1", f.InboxCountTextBox.Text)
+                                             End Sub)
+        Assert.Equal(1, Mail.Count())
+        WithImporter("frmTompkins_Importer", Sub()
+                                                 Dim f = Ui.Forms().frmTompkins_Importer
+                                                 f.GetMailButton.PerformClick()
+                                             End Sub)
+        Assert.Equal(0, Mail.Count())
+        Assert.Equal(0, Incidents().Rows.Count)
     End Sub
 End Class
