@@ -189,7 +189,7 @@ Partial Class frmOnondaga_Importer
         Me.PortNumber.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.PortNumber.Location = New System.Drawing.Point(993, 139)
         Me.PortNumber.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
-        Me.PortNumber.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
+        Me.PortNumber.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.PortNumber.Name = "PortNumber"
         Me.PortNumber.ReadOnly = True
         Me.PortNumber.Size = New System.Drawing.Size(59, 23)
@@ -379,7 +379,7 @@ Partial Class frmOnondaga_Importer
         Me.popPortNumber.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.popPortNumber.Location = New System.Drawing.Point(577, 176)
         Me.popPortNumber.Margin = New System.Windows.Forms.Padding(3, 4, 3, 4)
-        Me.popPortNumber.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
+        Me.popPortNumber.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.popPortNumber.Name = "popPortNumber"
         Me.popPortNumber.ReadOnly = True
         Me.popPortNumber.RightToLeft = System.Windows.Forms.RightToLeft.Yes

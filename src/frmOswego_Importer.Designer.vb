@@ -239,7 +239,7 @@ Partial Class frmOswego_Importer
         Me.popPortNumber.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.FireStationBindingSource, "popPortNumber", True))
         Me.popPortNumber.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.popPortNumber.Location = New System.Drawing.Point(495, 173)
-        Me.popPortNumber.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
+        Me.popPortNumber.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.popPortNumber.Name = "popPortNumber"
         Me.popPortNumber.ReadOnly = True
         Me.popPortNumber.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -481,7 +481,7 @@ Partial Class frmOswego_Importer
         Me.PortNumber2.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.FireStationBindingSource, "popPortNumber", True))
         Me.PortNumber2.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.PortNumber2.Location = New System.Drawing.Point(851, 113)
-        Me.PortNumber2.Maximum = New Decimal(New Integer() {65535, 0, 0, 0})
+        Me.PortNumber2.Maximum = New Decimal(New Integer() {9999, 0, 0, 0})
         Me.PortNumber2.Name = "PortNumber2"
         Me.PortNumber2.ReadOnly = True
         Me.PortNumber2.Size = New System.Drawing.Size(51, 23)

@@ -6,9 +6,8 @@ Imports System.Runtime.ExceptionServices
 ''' </summary>
 Public Class MailImporterTests
     Private Const Sender As String = "dispatch@county911.example"
-    ' A host name holding "IMAP" (the forms' switch to IMAP) that is the loopback address itself:
-    ' the IPv4-mapped form of 127.0.0.1, with "IMAP" as its scope text.
-    Private Const ImapHost As String = "::ffff:127.0.0.1%IMAP"
+    ' A host name holding "IMAP" (the forms' switch to IMAP) that is this machine (libnss-myhostname).
+    Private Const ImapHost As String = "imap.localhost"
 
     Private Shared ReadOnly Today As Date = Date.Today
     Private Shared ReadOnly Dashed As String = Today.ToString("MM-dd-yyyy")
