@@ -5,8 +5,8 @@
 ' the connection string are ignored.
 ' Declared in the project's own source, these classes win over System.Data's. Only what
 ' frmIncidentImporter_ADI calls is here. Its SQL runs unchanged, as the Access engine reads it:
-' "x <> NULL" is "x IS NOT NULL" and "x = NULL" (outside an UPDATE's SET list) is "x IS NULL";
-' LEN is SQLite's length; true/false are SQLite's TRUE/FALSE (1/0); "?" binds by position.
+' "x <> NULL" is "x IS NOT NULL"; LEN is SQLite's length; true/false are SQLite's TRUE/FALSE
+' (1/0); "?" binds by position.
 ' A reader holds all its rows once executed, so, as under Access, a table being read can be
 ' updated through another connection before the reader is closed.
 Option Strict On
@@ -86,21 +86,16 @@ Namespace Global.System.Data.OleDb
 
         ' String literals and [names] are matched first so that they are left alone.
         Private Shared ReadOnly AccessSql As New Regex(
-            "'(?:[^']|'')*'|""[^""]*""|\[[^\]]*\]|(?<set>\bSET\b)|(?<where>\bWHERE\b)|" &
-            "(?<isnot><>\s*NULL\b)|(?<is>(?<![<>!])=\s*NULL\b)|(?<len>\bLEN\s*\()",
+            "'(?:[^']|'')*'|""[^""]*""|\[[^\]]*\]|(?<isnot><>\s*NULL\b)|(?<len>\bLEN\s*\()",
             RegexOptions.IgnoreCase)
 
         Private Function ToSqlite() As SqliteCommand
             If connection Is Nothing OrElse connection.Sqlite Is Nothing Then
                 Throw New InvalidOperationException("The connection is not open.")
             End If
-            Dim inSetList As Boolean = False
             Dim sql As String = AccessSql.Replace(text,
                 Function(m As Match) As String
-                    If m.Groups("set").Success Then inSetList = True
-                    If m.Groups("where").Success Then inSetList = False
                     If m.Groups("isnot").Success Then Return "IS NOT NULL"
-                    If m.Groups("is").Success AndAlso Not inSetList Then Return "IS NULL"
                     If m.Groups("len").Success Then Return "length("
                     Return m.Value
                 End Function)
