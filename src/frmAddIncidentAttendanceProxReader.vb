@@ -229,6 +229,9 @@ Public Class frmAddIncidentAttendanceProxReader
                 Me.Refresh()
                 ApparatusComboBox.Enabled = True
                 PossitionComboBox.Enabled = True
+                ' Under Mono a tap on the item still selected from the member before does not fill the box.
+                ApparatusComboBox.SelectedIndex = -1
+                PossitionComboBox.SelectedIndex = -1
                 ApparatusComboBox.Text = String.Empty
                 PossitionComboBox.Text = String.Empty
                 lblCardReader.Text = "Select Apparatus and Duty"

@@ -533,6 +533,7 @@ Public Class frmErie_CHARMS_Importer
         StreetName = String.Empty
         StreetSuffix = String.Empty
         StreetType = String.Empty
+        Apt = String.Empty
         Municipality = String.Empty
         ZipCode = String.Empty
         State = String.Empty
@@ -791,7 +792,6 @@ Public Class frmErie_CHARMS_Importer
                     Municipality = Municipality.Replace("AKR", "AKRON")
                     Municipality = Municipality.Replace("AMH", "AMHERST")
                     Municipality = Municipality.Replace("ANG", "ANGOLA")
-                    Municipality = Municipality.Replace("AKR", "AKRON")
                     Municipality = Municipality.Replace("TAL", "ALDEN")
                     Municipality = Municipality.Replace("VAL", "ALDEN")
                     Municipality = Municipality.Replace("TAU", "AURORA")
@@ -801,8 +801,8 @@ Public Class frmErie_CHARMS_Importer
                     Municipality = Municipality.Replace("BUF", "BUFFALO")
                     Municipality = Municipality.Replace("CHE", "CHEEKTOWAGA")
                     Municipality = Municipality.Replace("CLA", "CLARENCE")
-                    Municipality = Municipality.Replace("CLD", "COLDEN")
                     Municipality = Municipality.Replace("COL", "COLLINS")
+                    Municipality = Municipality.Replace("CLD", "COLDEN")
                     Municipality = Municipality.Replace("CON", "CONCORD")
                     Municipality = Municipality.Replace("DEP", "DEPEW")
                     Municipality = Municipality.Replace("EDN", "EDEN")
@@ -962,6 +962,9 @@ Public Class frmErie_CHARMS_Importer
                         End If
                     ElseIf Mid(StreetName, LineCharCount - 3, 1).Contains(" ") Then
                         StreetType = Mid(StreetName, LineCharCount - 2, 3).Trim
+                        If Not IsNumeric(StreetType) Then
+                            StreetName = Mid(StreetName, 1, LineCharCount - 4).Trim
+                        End If
                     ElseIf Mid(StreetName, LineCharCount - 4, 1).Contains(" ") Then
                         StreetType = Mid(StreetName, LineCharCount - 3, 4).Trim
                         If Not IsNumeric(StreetType) Then
@@ -1408,9 +1411,9 @@ Public Class frmErie_CHARMS_Importer
     End Sub
 
 
-    Private Sub SubjectFilterTextBox2_TextChanged(sender As Object, e As EventArgs)
+    Private Sub SubjectFilterTextBox2_TextChanged(sender As Object, e As EventArgs) Handles SubjectFilterTextBox2.TextChanged
         Try
-            If SubjectFilterTextBox.Text = "Admin" Then
+            If SubjectFilterTextBox2.Text = "Admin" Then
                 GetMailButton.Visible = False
                 ParseIncidentButton.Visible = True
             Else

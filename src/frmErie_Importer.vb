@@ -616,8 +616,7 @@ Public Class frmErie_Importer
             ' dispatch time.
             If MailReceivedDate > #1/1/2010# Then
                DispatchDate = Format(MailReceivedDate, "MM/dd/yyyy")
-               ' "hh" is the 12-hour clock with no AM/PM marker, so 14:35 is stored as 02:35.
-               DispatchTime = Format(MailReceivedDate, "hh:mm")
+               DispatchTime = Format(MailReceivedDate, "HH:mm")
             End If
          End If
          ' The enroute, on-scene and close dates copy the dispatch date. Their times stay empty.

@@ -982,16 +982,17 @@ Public Class frmTompkins_Importer
         End Try
 
 
-        ' Shows the parsed fields, then inserts or updates the record. Unlike ParseEMSIncident
-        ' this does no zip lookup, so ZipCode stays empty on this path.
+        ' Fills State and ZipCode from Municipality, shows the parsed fields, then inserts or
+        ' updates the record.
+        LookupZipCode()
         PopulateIncidentListBox()
         CheckIfIncidentExists()
         Cursor = Cursors.Default
     End Sub
 
     ''' <summary>
-    ''' EMS counterpart of ParseFireIncident. It is keyed on the EMS letter and offset, uses the EMS
-    ''' unit list and adds a zip lookup.
+    ''' EMS counterpart of ParseFireIncident. It is keyed on the EMS letter and offset and uses the
+    ''' EMS unit list.
     ''' </summary>
     Private Sub ParseEMSIncident()
         'Variables

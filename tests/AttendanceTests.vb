@@ -9,7 +9,7 @@ Public Class AttendanceTests
     Private Shared Sub Seed(Optional importerName As String = "")
         Db.Reset(importerName)
         If File.Exists(CardFile) Then File.Delete(CardFile)
-        Db.Exec("INSERT INTO MemberInformation (MemberID, Customers_CustomerID, IDNumber, FirstName, LastName, CardNumber) VALUES (11, 1, '101', 'John', 'Smith', '0000001200'), (12, 1, '102', 'Mary', 'Jones', '4321')")
+        Db.Exec("INSERT INTO MemberInformation (MemberID, Customers_CustomerID, IDNumber, FirstName, LastName, CardNumber) VALUES (11, 1, '101', 'John', 'Smith', '0000001200'), (12, 1, '102', 'Mary', 'Jones', '4321'), (13, 1, '103', 'Bob', 'Brown', '0000002200')")
         Db.Exec("INSERT INTO ApparatusList (Customers_CustomerID, Apparatus) VALUES (1, 'Engine 1'), (1, 'Rescue 2')")
         Db.Exec("INSERT INTO PossitionList (Customers_CustomerID, Possition) VALUES (1, 'Driver'), (1, 'Officer')")
         Db.Exec("INSERT INTO Incidents (IncidentID, Customers_CustomerID, IncidentNFIRS, IncidentDescription, DispatchDateNFIRS, DispatchTimeNFIRS, CloseDateNFIRS, LocNumberPost, LocStreetName, LocStreetType) VALUES (501, 1, 2600001, 'STRUCTURE FIRE', CURDATE(), '09:15', CURDATE(), '12', 'MAIN', 'ST'), (502, 1, 2600002, 'MVA', CURDATE(), '14:05', CURDATE(), '7', 'OAK', 'AVE')")
@@ -71,6 +71,15 @@ Public Class AttendanceTests
                    Assert.Equal("Total Attendance:  1", form.lblTotalAttendance.Text)
                    Assert.Equal("Swipe card or fob now", form.lblCardReader.Text)
                    Assert.Equal("", form.MemberTextBox.Text)
+
+                   ' The next member of the crew picks the same apparatus and duty.
+                   Assert.True(Swipe(form, "0 0 0 0 0 0 2 200", "103  Bob Brown"), form.MemberTextBox.Text)
+                   form.ApparatusComboBox.SelectedItem = "Rescue 2"
+                   form.PossitionComboBox.SelectedItem = "Officer"
+                   form.AddMoreButton.PerformClick()
+                   rows = AttendanceRows()
+                   Assert.Equal({"103", "Rescue 2", "Officer"}, {"IdNumber", "ApparatusName", "Position"}.Select(Function(c) rows.Rows(1)(c).ToString()).ToArray())
+                   Assert.Equal("Total Attendance:  2", form.lblTotalAttendance.Text)
                    Assert.Empty(Ui.Messages)
                End Sub)
     End Sub

@@ -20,7 +20,7 @@ Public Class ErieImporterTests
         Db.Exec("UPDATE FireStation SET PopServerName = @p0, popPortNumber = @p1, PopEmailAddress = 'fire', PopPassword = 'secret', " &
                 "popEmailFilter = @p2, popSubjectFilter = @p3, ApparatusList = 'E1,E2', EmsApparatus = 'A1', CountyID = '14', EmsID = '1499' " &
                 "WHERE Customers_CustomerID = 1", server, port, Sender, subjectFilter)
-        Db.Exec("INSERT INTO City_ZipCodeList (Customers_CustomerID, City, State, ZipCode) VALUES (1, 'LANCASTER', 'NY', '14086')")
+        Db.Exec("INSERT INTO City_ZipCodeList (Customers_CustomerID, City, State, ZipCode) VALUES (1, 'LANCASTER', 'NY', '14086'), (1, 'AKRON', 'NY', '14001'), (1, 'COLDEN', 'NY', '14033')")
     End Sub
 
     ''' <summary>A message as the server keeps it; Date is the dispatch time, the body as given.</summary>
@@ -44,12 +44,12 @@ Public Class ErieImporterTests
     End Function
 
     ' The CHARMS close-out report, labels where the parser looks for them.
-    Private Shared Function CharmsBody(complaint As String) As String
+    Private Shared Function CharmsBody(complaint As String, Optional address As String = "45 N MAIN ST VLN Apt: 3B Cross Street: ELM ST") As String
         Dim day = Date.Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
         Return "CHARMS INCIDENT REPORT" & vbLf &
                "Complaint #" & complaint & "   Date Reported: " & day & vbLf &
                "Description: STRUCTURE FIRE Response Type: FIRE" & vbLf &
-               "Address: 45 N MAIN ST VLN Apt: 3B Cross Street: ELM ST" & vbLf &
+               "Address: " & address & vbLf &
                "Dispatched: 14:05:10 " & day & vbLf &
                "Enroute: 14:08:00 " & day & vbLf &
                "On Scene: 14:15:30 " & day & vbLf &
@@ -130,7 +130,7 @@ Public Class ErieImporterTests
         Assert.Equal("", row("LocalIncidentNumber").ToString())
         Assert.Equal("STRUCTURE FIRE", row("IncidentDescription"))
         Assert.Equal(Date.Today, CDate(row("DispatchDateNFIRS")))
-        Assert.Equal("02:35", row("DispatchTimeNFIRS"))
+        Assert.Equal("14:35", row("DispatchTimeNFIRS"))
         Assert.Equal(Date.Today, CDate(row("CloseDateNFIRS")))
         Assert.Equal("45", row("LocNumberPost"))
         Assert.Equal("N", row("LocPrefix"))
@@ -207,8 +207,10 @@ Public Class ErieImporterTests
                                   listed = Items(charms.IncidentListBox)
                                   Assert.Equal("1", charms.NumberOfProcessedTextBox.Text)
                                   Assert.Equal("1", charms.UnknowSenderCountTextBox.Text)
-                                  ' The same report again is read and deleted, but adds no row.
+                                  ' The same report again is read and deleted, but adds no row; a new one without
+                                  ' an apartment, in another town, follows it.
                                   Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25012345")))
+                                  Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25012346", "310 W MAIN AVE AKR Apt:")))
                                   charms.GetMailButton.PerformClick()
                                   again = Items(charms.LogListBox)
                               End Sub)
@@ -219,9 +221,11 @@ Public Class ErieImporterTests
         Assert.Contains("Local Incident Number: 25012345", listed)
         Assert.Contains("Duplicate Incident NOT imported", again)
         Assert.Equal(0, Mail.Count())
-        Assert.Contains("Complaint #25012345", File.ReadAllText(MessageFile))
+        Assert.Contains("Complaint #250123", File.ReadAllText(MessageFile))
         Dim rows = Incidents()
-        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal(2, rows.Rows.Count)
+        Assert.Equal({"25012346", "310", "W", "MAIN", "AVE", "", "AKRON", "14001"},
+                     {"LocalIncidentNumber", "LocNumberPost", "LocPrefix", "LocStreetName", "LocStreetType", "Appartment", "City", "ZipCode"}.Select(Function(c) rows.Rows(1)(c).ToString()).ToArray())
         Dim row = rows.Rows(0)
         Assert.Equal(2500001, CInt(row("IncidentNFIRS")))
         Assert.Equal("25012345", row("LocalIncidentNumber"))
@@ -249,7 +253,7 @@ Public Class ErieImporterTests
     Public Sub CharmsGetMailOverImapInsertsTheReportAndReadsAtMost25()
         ' A server name holding "IMAP" takes the IMAP branch; imap.localhost is this machine.
         Prepare("Erie_CHARMS_Importer", "imap.localhost", Mail.ImapPort, "CHARMS")
-        Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25000777")))
+        Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25000777", "45 N MAIN ST CLD Apt: 3B Cross Street: ELM ST")))
         Mail.Deliver(Message("someone@else.test", "CHARMS Close Out", CharmsBody("25000778")))
         Dim log As List(Of String) = Nothing, rejected As String = Nothing, left As String = Nothing
         Ui.Run(Sub()
@@ -279,6 +283,8 @@ Public Class ErieImporterTests
         Assert.Equal(2500001, CInt(rows.Rows(0)("IncidentNFIRS")))
         Assert.Equal("14:05", rows.Rows(0)("DispatchTimeNFIRS"))
         Assert.Equal("MAIN", rows.Rows(0)("LocStreetName"))
+        Assert.Equal("COLDEN", rows.Rows(0)("City"))
+        Assert.Equal("14033", rows.Rows(0)("ZipCode"))
     End Sub
 
     <Fact>
@@ -322,6 +328,10 @@ Public Class ErieImporterTests
                                   before = grid.RowCount
                                   parse.PerformClick()
                                   after = grid.RowCount
+                                  ' Another subject typed on the Setup tab offers Get Mail again.
+                                  f.Controls.Find("SubjectFilterTextBox2", True)(0).Text = "Dispatch"
+                                  Assert.True(getMail.Visible)
+                                  Assert.False(parse.Visible)
                               End Sub)
                End Sub)
         Assert.Equal(0, before)

@@ -242,6 +242,7 @@ Public Class MailImporterTests
 
     Private Shared Sub TompkinsGetMail(server As String, port As Integer)
         Station("Tompkins_Importer", server, port, "Dispatch", "E9,L9", "F", "M", 10)
+        Db.Exec("INSERT INTO City_ZipCodeList (Customers_CustomerID, City, State, ZipCode) VALUES (1, 'ITHACA', 'NY', '14850')")
         Mail.Deliver(Message(Sender, "Dispatch F26-00123", TompkinsBody()))
         Mail.Deliver(Message("stranger@elsewhere.example", "Dispatch F26-00999", TompkinsBody().Replace("00123", "00999")))
         WithImporter("frmTompkins_Importer", Sub()
@@ -256,6 +257,7 @@ Public Class MailImporterTests
         Dim rows = Incidents()
         Assert.Equal(1, rows.Rows.Count)
         AssertIncident(rows.Rows(0), 2600133, "F26-00123", {"14:33", "14:34", "14:41", "15:20"}, "215", "N", "TIOGA", "ST", "ITHACA")
+        Assert.Equal("14850", rows.Rows(0)("ZipCode"))
         Assert.Equal(0, Mail.Count())
     End Sub
 
