@@ -257,6 +257,14 @@ Public Class frmIncidentImporter_ADI
             Dim SelectQuery As String = "SELECT* FROM tblIncidents WHERE ProcessedByNFIRS = false AND Incident <> NULL  AND LEN(IncidentNFIRS) = 7"
             Dim Command As New OleDbCommand(SelectQuery, AdiConnection)
             Dim AdiReader As OleDbDataReader = Command.ExecuteReader(CommandBehavior.CloseConnection)
+            ' The counter goes on from the highest number it gave before (below the 7 digits of a
+            ' real number), so it does not repeat a stored one.
+            Dim connMax As New MySqlConnection(MySqlDatabaseConnectionString)
+            connMax.Open()
+            Dim cmdMax As New MySqlCommand("SELECT IFNULL(MAX(IncidentNFIRS), 0) FROM Incidents WHERE Customers_CustomerID = @CustomerID AND IncidentNFIRS < 1000000", connMax)
+            cmdMax.Parameters.AddWithValue("@CustomerID", GlobalCustomerID)
+            MaxIncidentNumber = CInt(cmdMax.ExecuteScalar())
+            connMax.Close()
             If AdiReader.HasRows = True Then
                 While AdiReader.Read
 
@@ -385,9 +393,11 @@ Public Class frmIncidentImporter_ADI
     ''' </summary>
     Private Sub LookupTown()
         Try
+            State2 = String.Empty
+            ZipCode2 = String.Empty
             If IsNumeric(Municipality2) Then
-                ' ZipCode2 takes the numeric value even when no row matches. State2 is only
-                ' overwritten on a match.
+                ' ZipCode2 takes the numeric value even when no row matches. State2 is only set
+                ' on a match.
                 ZipCode2 = Municipality2
                 If ZipCode2.Length >= 5 Then
                     Dim conn As MySqlConnection
@@ -429,7 +439,6 @@ Public Class frmIncidentImporter_ADI
                 If reader.HasRows Then
                     While reader.Read()
                         State2 = reader("State").ToString
-                        ' With no match, State2 and ZipCode2 keep the previous incident's values.
                         ZipCode2 = reader("ZipCode").ToString
                     End While
                 End If

@@ -108,7 +108,8 @@ Public Class AdiImporterTests
         Db.Reset("ADI")
         Db.Exec("INSERT INTO City_ZipCodeList (Customers_CustomerID, City, State, ZipCode) VALUES (1, 'SPRINGFIELD', 'NY', '13456'), (1, 'LIVERPOOL', 'NY', '13090')")
         Db.Exec("INSERT INTO IncidentTypeListNFIRS (IncidentTypeNumber, IncidentTypeDescription) VALUES ('111', 'Building fire'), ('322', 'MVA with injuries')")
-        Db.Exec("INSERT INTO Incidents (Customers_CustomerID, IncidentNFIRS, LocalIncidentNumber, IncidentDescription, DispatchDateNFIRS) VALUES (1, 2600050, '26-000050', 'ALREADY HERE', '2024-03-01')")
+        ' The second row took the counter in an earlier import.
+        Db.Exec("INSERT INTO Incidents (Customers_CustomerID, IncidentNFIRS, LocalIncidentNumber, IncidentDescription, DispatchDateNFIRS) VALUES (1, 2600050, '26-000050', 'ALREADY HERE', '2024-03-01'), (1, 1, '26-000040', 'EARLIER IMPORT', '2024-02-20')")
         ' Dispatched yesterday, closed today: listed by the attendance screen at any hour.
         Dim yesterday = Date.Today.AddDays(-1).ToString("yyyy-MM-dd"), today = Date.Today.ToString("yyyy-MM-dd")
         MakeLog()
@@ -118,6 +119,7 @@ Public Class AdiImporterTests
         AddLogRow("26-000050", "2600050", "111", "DUPLICATE FIRE", "9", "ELM", "SPRINGFIELD", "2024-03-01", "2024-03-01", "2024-03-01")
         AddLogRow("26-000090", "2600090", "111", "OLD FIRE", "1", "OAK", "SPRINGFIELD", "2024-02-01", "2024-02-01", "2024-02-01", processed:=1)
         AddLogRow("26-000103", "260103", "111", "SHORT NUMBER", "2", "PINE", "SPRINGFIELD", "2024-03-05", "2024-03-05", "2024-03-05")
+        AddLogRow("26-000104", "2600104", "111", "BRUSH FIRE", "5", "HILL", "NOWHERE", "2024-03-06", "2024-03-06", "2024-03-06")
         Dim listed As New List(Of String)
         Ui.Run(Sub()
                    Dim menu = Ui.Forms().MainMenu
@@ -143,10 +145,10 @@ Public Class AdiImporterTests
         Assert.Contains("Local Incident Number: 26-000050", listed)
 
         Dim rows = Db.Rows("SELECT * FROM Incidents ORDER BY IncidentID")
-        Assert.Equal(3, rows.Rows.Count)
+        Assert.Equal(5, rows.Rows.Count)
         Assert.Equal("ALREADY HERE", rows.Rows(0)("IncidentDescription"))
 
-        Dim fire = rows.Rows(1)
+        Dim fire = rows.Rows(2)
         Assert.Equal(2600101, fire("IncidentNFIRS"))
         Assert.Equal("26-000101", fire("LocalIncidentNumber"))
         Assert.Equal(Date.Today.AddDays(-1), fire("DispatchDateNFIRS"))
@@ -162,10 +164,11 @@ Public Class AdiImporterTests
         Assert.Equal("E1 RESPOND 12 MAIN ST SMOKE SHOWING", fire("RipAndRun"))
         Assert.Equal({"12345", "NY"}, {fire("MyFDIDNumber"), fire("MyState")})
 
-        ' A number ending in 00000 takes the counter; a zip code gives the town; a missing close
-        ' date leaves close and on-scene at the dispatch date; no rip-and-run text leaves it empty.
-        Dim mva = rows.Rows(2)
-        Assert.Equal(1, mva("IncidentNFIRS"))
+        ' A number ending in 00000 takes the counter, after the one it gave before; a zip code gives
+        ' the town; a missing close date leaves close and on-scene at the dispatch date; no
+        ' rip-and-run text leaves it empty.
+        Dim mva = rows.Rows(3)
+        Assert.Equal(2, mva("IncidentNFIRS"))
         Assert.Equal("26-000102", mva("LocalIncidentNumber"))
         Assert.Equal({"LIVERPOOL", "NY", "13090"}, {mva("City"), mva("State"), mva("ZipCode")})
         Assert.Equal(#2024-03-04#, mva("CloseDateNFIRS"))
@@ -173,6 +176,8 @@ Public Class AdiImporterTests
         Assert.Equal("MVA with injuries", mva("IncidentTypeNFIRS"))
         Assert.Equal("", mva("RipAndRun"))
         Assert.Equal({"12345", "NY"}, {mva("MyFDIDNumber"), mva("MyState")})
+        ' A town with no lookup row takes no state or zip code from the incident before.
+        Assert.Equal({"NOWHERE", "", ""}, {rows.Rows(4)("City"), rows.Rows(4)("State"), rows.Rows(4)("ZipCode")})
 
         Assert.Equal({1L, 1L, 1L, 1L, 0L}, {LogProcessed("26-000101"), LogProcessed("26-000102"), LogProcessed("26-000050"), LogProcessed("26-000090"), LogProcessed("26-000103")})
     End Sub
