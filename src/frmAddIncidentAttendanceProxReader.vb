@@ -200,7 +200,7 @@ Public Class frmAddIncidentAttendanceProxReader
     Private Sub LookupMember()
         Try
             ' The grid stays locked from lookup until save, so the bound incident ID cannot change
-            ' under a member. It is unlocked again on a failed match and after a save.
+            ' under a member. It is unlocked again on a failed match or lookup and after a save.
             tblAlarmsDataGridView.Enabled = False
             Dim FirstName As String = String.Empty
             Dim LastName As String = String.Empty
@@ -250,6 +250,8 @@ Public Class frmAddIncidentAttendanceProxReader
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Member Lookup Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
             lblCardReader.Text = "Swipe card or fob now"
+            tblAlarmsDataGridView.Enabled = True
+            RFIDreadTimer.Enabled = True
         End Try
     End Sub
 
