@@ -435,7 +435,6 @@ Partial Class frmErie_CHARMS_Importer
         'Label6
         '
         Me.Label6.AutoSize = True
-        Me.Label6.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopPassword", True))
         Me.Label6.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label6.Location = New System.Drawing.Point(773, 86)
         Me.Label6.Name = "Label6"
@@ -457,7 +456,6 @@ Partial Class frmErie_CHARMS_Importer
         'Label7
         '
         Me.Label7.AutoSize = True
-        Me.Label7.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopEmailAddress", True))
         Me.Label7.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label7.Location = New System.Drawing.Point(742, 57)
         Me.Label7.Name = "Label7"
@@ -500,7 +498,6 @@ Partial Class frmErie_CHARMS_Importer
         'Label12
         '
         Me.Label12.AutoSize = True
-        Me.Label12.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popPortNumber", True))
         Me.Label12.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label12.Location = New System.Drawing.Point(722, 115)
         Me.Label12.Name = "Label12"
@@ -547,7 +544,6 @@ Partial Class frmErie_CHARMS_Importer
         'Label17
         '
         Me.Label17.AutoSize = True
-        Me.Label17.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popEmailFilter", True))
         Me.Label17.Location = New System.Drawing.Point(700, 145)
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(145, 16)
@@ -557,7 +553,6 @@ Partial Class frmErie_CHARMS_Importer
         'Label18
         '
         Me.Label18.AutoSize = True
-        Me.Label18.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popEmailFilter", True))
         Me.Label18.Location = New System.Drawing.Point(735, 177)
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(110, 16)

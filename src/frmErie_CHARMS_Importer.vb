@@ -63,6 +63,8 @@ Public Class frmErie_CHARMS_Importer
     Friend DispatchDateFilter As Date = Date.Today
     Friend CloseDateFilter As Date = Date.Today
     Friend DuplicateIncident As Boolean = False
+    ' Set when the incident could not be read back or stored; its message then stays on the server.
+    Private ImportFailed As Boolean = False
 
     ''' <summary>
     ''' Fill must run before the "Admin" check, because SubjectFilterTextBox shows the stored
@@ -127,7 +129,8 @@ Public Class frmErie_CHARMS_Importer
     ''' <summary>
     ''' Reads up to 25 messages per click over POP3 or IMAP, with the same rules in both branches.
     ''' Every message read is deleted from the mailbox, whether processed, wrong subject or unknown
-    ''' sender, so a rejected message is not seen by a later run.
+    ''' sender, so a rejected message is not seen by a later run. Only a report that could not be
+    ''' read back or stored stays, for the next run.
     ''' </summary>
     Private Sub GetMailButton_Click(sender As Object, e As EventArgs) Handles GetMailButton.Click
 
@@ -271,10 +274,11 @@ Public Class frmErie_CHARMS_Importer
 
                                 ' Parsing and the database insert finish before the message is
                                 ' deleted below.
+                                ImportFailed = False
                                 ReadIncident()
 
                                 'delete POP email here
-                                MyMailBeePopObject.DeleteMessage(MsgCount)
+                                If Not ImportFailed Then MyMailBeePopObject.DeleteMessage(MsgCount)
                                 SubjectCount += 1
                                 NumberOfProcessedTextBox.Text = SubjectCount.ToString
                                 Refresh()
@@ -361,10 +365,7 @@ Public Class frmErie_CHARMS_Importer
                     ' the numbers stay valid throughout.
                     For msgCount = 1 To MessagesToRead
 
-                        ' This branch compares From.ToString where the POP branch compares
-                        ' From.Email, so the allowed-sender text must match the form each one
-                        ' produces.
-                        fromAddress = ImapMessage.Item(msgCount - 1).From.ToString.Trim()
+                        fromAddress = ImapMessage.Item(msgCount - 1).From.Email.Trim()
                         toAddress = ImapMessage.Item(msgCount - 1).To.ToString.Trim()
                         subjectText = ImapMessage.Item(msgCount - 1).Subject.ToString.Trim()
 
@@ -415,9 +416,10 @@ Public Class frmErie_CHARMS_Importer
                                 End Try
 
 
+                                ImportFailed = False
                                 ReadIncident()
                                 'delete IMAP email here
-                                MyMailBeeImapObject.DeleteMessages(CStr(msgCount), False)
+                                If Not ImportFailed Then MyMailBeeImapObject.DeleteMessages(CStr(msgCount), False)
 
                                 SubjectCount += 1
                                 NumberOfProcessedTextBox.Text = SubjectCount.ToString
@@ -503,6 +505,7 @@ Public Class frmErie_CHARMS_Importer
             ParseIncident()
         Catch ex As Exception
             MessageBox.Show("ERROR READING INCIDENT" & vbCr & ex.Message)
+            ImportFailed = True
             Cursor = Cursors.Default
         End Try
 
@@ -910,24 +913,24 @@ Public Class frmErie_CHARMS_Importer
 
             LineCharCount = StreetName.Length
 
-            ' The length is taken once before the suffix tests, and the last two characters decide
-            ' the suffix. "MAIN ST NE" (10 characters) gives Mid(9, 2) = "NE", so the suffix is
+            ' The length is taken once before the suffix tests, and the last word decides the
+            ' suffix. "MAIN ST NE" (10 characters) gives Mid(8, 3) = " NE", so the suffix is
             ' "NE" and the name "MAIN ST". "MAIN ST N" (9) gives " N", so the name is "MAIN ST".
             If LineCharCount >= 4 Then
-                If Mid(StreetName, LineCharCount - 1, 2).Contains("NE") Then
+                If Mid(StreetName, LineCharCount - 2, 3).Contains(" NE") Then
                     StreetSuffix = "NE"
                     StreetName = Mid(StreetName, 1, LineCharCount - 3).Trim
                 End If
 
-                If Mid(StreetName, LineCharCount - 1, 2).Contains("NW") Then
+                If Mid(StreetName, LineCharCount - 2, 3).Contains(" NW") Then
                     StreetSuffix = "NW"
                     StreetName = Mid(StreetName, 1, LineCharCount - 3).Trim
                 End If
-                If Mid(StreetName, LineCharCount - 1, 2).Contains("SE") Then
+                If Mid(StreetName, LineCharCount - 2, 3).Contains(" SE") Then
                     StreetSuffix = "SE"
                     StreetName = Mid(StreetName, 1, LineCharCount - 3).Trim
                 End If
-                If Mid(StreetName, LineCharCount - 1, 2).Contains("SW") Then
+                If Mid(StreetName, LineCharCount - 2, 3).Contains(" SW") Then
                     StreetSuffix = "SW"
                     StreetName = Mid(StreetName, 1, LineCharCount - 3).Trim
                 End If
@@ -1023,7 +1026,7 @@ Public Class frmErie_CHARMS_Importer
                         DispatchDate = Trim(Mid(LineRead, StartChar - 1, 10)).Trim
                         DispatchDate = DispatchDate.ToShortDateString
                         ' All four dates follow the dispatch date found here, replacing the report
-                        ' date set earlier.
+                        ' date set earlier, until a later line gives its own date.
                         EnrouteDate = DispatchDate
                         OnsceneDate = DispatchDate
                         CloseDate = DispatchDate
@@ -1071,7 +1074,7 @@ Public Class frmErie_CHARMS_Importer
                         EnrouteTime = Trim(Mid(LineRead, StartChar - 1, 5)).Trim
                         StartChar = LineRead.IndexOf("/")
                         EnrouteDate = Trim(Mid(LineRead, StartChar - 1, 10)).Trim
-                        EnrouteDate = DispatchDate.ToShortDateString
+                        EnrouteDate = EnrouteDate.ToShortDateString
                     End If
                 End If
             End If
@@ -1113,7 +1116,7 @@ Public Class frmErie_CHARMS_Importer
                         OnsceneTime = Trim(Mid(LineRead, StartChar - 1, 5)).Trim
                         StartChar = LineRead.IndexOf("/")
                         OnsceneDate = Trim(Mid(LineRead, StartChar - 1, 10)).Trim
-                        OnsceneDate = DispatchDate.ToShortDateString
+                        OnsceneDate = OnsceneDate.ToShortDateString
                     End If
                 End If
             End If
@@ -1155,7 +1158,7 @@ Public Class frmErie_CHARMS_Importer
                         CloseTime = Trim(Mid(LineRead, StartChar - 1, 5)).Trim
                         StartChar = LineRead.IndexOf("/")
                         CloseDate = Trim(Mid(LineRead, StartChar - 1, 10)).Trim
-                        CloseDate = DispatchDate.ToShortDateString
+                        CloseDate = CloseDate.ToShortDateString
                     End If
                 End If
             End If
@@ -1406,6 +1409,7 @@ Public Class frmErie_CHARMS_Importer
         Catch ex As Exception
             LogListBox.Items.Add("DATABASE WRITE ERROR " & vbCr & ex.Message)
             LogListBox.Items.Add("")
+            ImportFailed = True
             Cursor = Cursors.Default
         End Try
     End Sub

@@ -48,6 +48,8 @@ Public Class frmErie_Importer
    Friend MyFDIDNumber As String = String.Empty
    Friend MyState As String = String.Empty
    Friend DuplicateIncident As Boolean = False
+   ' Set when the incident could not be read back or stored; its message then stays on the server.
+   Private ImportFailed As Boolean = False
 
    Private Sub frmErie_Importer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
       Try
@@ -217,10 +219,11 @@ Public Class frmErie_Importer
                      Catch ex As Exception
                         LogListBox.Items.Add("FAILURE TO DOWNLOAD ATTACHMENTS" & Chr(13) & ex.Message)
                      End Try
-                     ' ReadIncident catches its own errors, so the next line deletes the message
-                     ' whether or not the parse or the database insert worked.
+                     ' ReadIncident catches its own errors. If reading the saved body or the
+                     ' database insert failed, the message stays on the server for the next run.
+                     ImportFailed = False
                      ReadIncident()
-                     pop3.DeleteMessage(I)
+                     If Not ImportFailed Then pop3.DeleteMessage(I)
                      MessageCounter += 1
                      NumberOfProcessedTextBox.Text = MessageCounter.ToString
                      Refresh()
@@ -283,6 +286,7 @@ Public Class frmErie_Importer
          ParseIncident()
       Catch ex As Exception
          MessageBox.Show("ERROR READING INCIDENT" & Chr(13) & ex.Message)
+         ImportFailed = True
          Cursor = Cursors.Default
       End Try
    End Sub
@@ -336,7 +340,7 @@ Public Class frmErie_Importer
          Incident = RawIncidentListBox.Items(CounterKey)
          ' Searches the lines for "Nature:". An empty body throws on Items(0); the catch logs it,
          ' and the message produces no incident.
-         Do Until Incident.Contains("Nature:") Or CounterKey >= TotalItems - 1
+         Do Until Incident.Contains("Nature:") Or CounterKey >= TotalItems
             Incident = RawIncidentListBox.Items(CounterKey)
             CounterKey += 1
          Loop
@@ -362,7 +366,7 @@ Public Class frmErie_Importer
          Incident = RawIncidentListBox.Items(CounterKey)
          ' Any line containing "2ND ALERT" skips the import. Such messages are counted as
          ' processed, not rejected.
-         Do Until Incident.Contains("2ND ALERT") Or CounterKey >= TotalItems - 1
+         Do Until Incident.Contains("2ND ALERT") Or CounterKey >= TotalItems
             Incident = RawIncidentListBox.Items(CounterKey)
             CounterKey += 1
          Loop
@@ -488,23 +492,23 @@ Public Class frmErie_Importer
                StreetPrefix = "SW"
                StreetName = Mid(StreetName, 4, 20).Trim
             End If
-            ' The suffix checks look at the last two characters: NE, NW, SE, SW, or a space
-            ' followed by N, S, E or W.
+            ' The suffix checks look at the last word: a space followed by NE, NW, SE, SW, N, S,
+            ' E or W.
             LengthIncident = StreetName.Length
             If LengthIncident >= 4 Then
-               If Mid(StreetName, LengthIncident - 1, 2).Contains("NE") Then
+               If Mid(StreetName, LengthIncident - 2, 3).Contains(" NE") Then
                   StreetSuffix = "NE"
                   StreetName = Mid(StreetName, 1, LengthIncident - 3).Trim
                End If
-               If Mid(StreetName, LengthIncident - 1, 2).Contains("NW") Then
+               If Mid(StreetName, LengthIncident - 2, 3).Contains(" NW") Then
                   StreetSuffix = "NW"
                   StreetName = Mid(StreetName, 1, LengthIncident - 3).Trim
                End If
-               If Mid(StreetName, LengthIncident - 1, 2).Contains("SE") Then
+               If Mid(StreetName, LengthIncident - 2, 3).Contains(" SE") Then
                   StreetSuffix = "SE"
                   StreetName = Mid(StreetName, 1, LengthIncident - 3).Trim
                End If
-               If Mid(StreetName, LengthIncident - 1, 2).Contains("SW") Then
+               If Mid(StreetName, LengthIncident - 2, 3).Contains(" SW") Then
                   StreetSuffix = "SW"
                   StreetName = Mid(StreetName, 1, LengthIncident - 3).Trim
                End If
@@ -816,6 +820,7 @@ Public Class frmErie_Importer
       Catch ex As Exception
          LogListBox.Items.Add("DATABASE WRITE ERROR " & Chr(13) & ex.Message)
          LogListBox.Items.Add("")
+         ImportFailed = True
          Cursor = Cursors.Default
       End Try
    End Sub

@@ -200,7 +200,7 @@ Namespace Global.MailBee.Mime
         Public ReadOnly Property From As EmailAddress
             Get
                 Dim box As MailboxAddress = message.From.Mailboxes.FirstOrDefault()
-                Return New EmailAddress(If(box Is Nothing, "", box.Address))
+                Return New EmailAddress(If(box Is Nothing, "", box.Address), If(box Is Nothing, "", box.ToString()))
             End Get
         End Property
 
@@ -312,17 +312,19 @@ Namespace Global.MailBee.Mime
         End Function
     End Class
 
-    ' From: the sender's address; ToString gives the bare address too, so the IMAP branches
-    ' (which compare From.ToString) and the POP branches (From.Email) see the same text.
+    ' From: Email is the sender's bare address; ToString gives the sender as the header names it,
+    ' with a display name where there is one ("County 911 <dispatch@county.example>").
     Public Class EmailAddress
         Public ReadOnly Property Email As String
+        Private ReadOnly display As String
 
-        Friend Sub New(email As String)
+        Friend Sub New(email As String, display As String)
             Me.Email = email
+            Me.display = display
         End Sub
 
         Public Overrides Function ToString() As String
-            Return Email
+            Return display
         End Function
     End Class
 

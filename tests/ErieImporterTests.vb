@@ -182,6 +182,40 @@ Public Class ErieImporterTests
     End Sub
 
     <Fact>
+    Public Sub ErieKeepsTheMessageWhenTheInsertFailsAndImportsItOnTheNextRun()
+        Prepare("Erie_Importer", "127.0.0.1", Mail.PopPort, "Dispatch")
+        Mail.Deliver(Message(Sender, "Erie Dispatch", "ERIE COUNTY FIRE DISPATCH" & vbLf & "Nature: CAR FIRE" & vbLf &
+                             "Location: 12 ELM LANE LANCASTER TOWN" & vbLf & "Remark: CALLER REPORTS SMOKE" & vbLf))
+        ' The database refuses the insert on the first run only; the street's type ends in NE.
+        Db.Exec("DROP TRIGGER IF EXISTS RefuseIncident")
+        Db.Exec("CREATE TRIGGER RefuseIncident BEFORE INSERT ON Incidents FOR EACH ROW SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'refused'")
+        Dim log As List(Of String) = Nothing, kept As Integer = -1
+        Try
+            Ui.Run(Sub()
+                       InImporter("frmErie_Importer",
+                                  Sub(f)
+                                      Dim erie = DirectCast(f, Attendance_Demon.frmErie_Importer)
+                                      erie.GetMailButton.PerformClick()
+                                      log = Items(erie.LogListBox)
+                                      kept = Mail.Count()
+                                      Db.Exec("DROP TRIGGER RefuseIncident")
+                                      erie.GetMailButton.PerformClick()
+                                  End Sub)
+                   End Sub)
+        Finally
+            Db.Exec("DROP TRIGGER IF EXISTS RefuseIncident")
+        End Try
+        Assert.Contains(log, Function(l) l.StartsWith("DATABASE WRITE ERROR"))
+        Assert.Equal(1, kept)
+        Assert.Equal(0, Mail.Count())
+        Dim rows = Incidents()
+        Assert.Equal(1, rows.Rows.Count)
+        Assert.Equal("CAR FIRE", rows.Rows(0)("IncidentDescription"))
+        Assert.Equal({"12", "ELM", "LANE", ""},
+                     {"LocNumberPost", "LocStreetName", "LocStreetType", "LocSuffix"}.Select(Function(c) rows.Rows(0)(c).ToString()).ToArray())
+    End Sub
+
+    <Fact>
     Public Sub CharmsGetMailOverPop3InsertsTheReportOnceAndSkipsItsDuplicate()
         Prepare("Erie_CHARMS_Importer", "127.0.0.1", Mail.PopPort, "CHARMS")
         Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25012345")))
@@ -213,6 +247,11 @@ Public Class ErieImporterTests
                                   Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25012346", "310 W MAIN AVE AKR Apt:")))
                                   charms.GetMailButton.PerformClick()
                                   again = Items(charms.LogListBox)
+                                  ' Setup tab: the caption beside the masked password box stays a caption.
+                                  charms.TabControl1.SelectedTab = charms.TabPage2
+                                  Application.DoEvents()
+                                  Assert.Equal("Password :", charms.Label6.Text)
+                                  Assert.Equal("secret", charms.PasswordTextBox2.Text)
                               End Sub)
                End Sub)
         Assert.Contains("Data Demon: Incident import complete", Ui.Messages)
@@ -253,7 +292,15 @@ Public Class ErieImporterTests
     Public Sub CharmsGetMailOverImapInsertsTheReportAndReadsAtMost25()
         ' A server name holding "IMAP" takes the IMAP branch; imap.localhost is this machine.
         Prepare("Erie_CHARMS_Importer", "imap.localhost", Mail.ImapPort, "CHARMS")
-        Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25000777", "45 N MAIN ST CLD Apt: 3B Cross Street: ELM ST")))
+        ' The unit goes en route, arrives and clears the day after dispatch; the sender's header
+        ' carries a display name.
+        Dim today = Date.Today.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim nextDay = Date.Today.AddDays(1).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture)
+        Dim body = CharmsBody("25000777", "45 N MAIN ST CLD Apt: 3B Cross Street: ELM ST")
+        For Each label In {"Enroute: 14:08:00 ", "On Scene: 14:15:30 ", "Cleared: 15:02:00 "}
+            body = body.Replace(label & today, label & nextDay)
+        Next
+        Mail.Deliver(Message("Erie County 911 <" & Sender & ">", "CHARMS Close Out", body))
         Mail.Deliver(Message("someone@else.test", "CHARMS Close Out", CharmsBody("25000778")))
         Dim log As List(Of String) = Nothing, rejected As String = Nothing, left As String = Nothing
         Ui.Run(Sub()
@@ -282,6 +329,9 @@ Public Class ErieImporterTests
         Assert.Equal("25000777", rows.Rows(0)("LocalIncidentNumber"))
         Assert.Equal(2500001, CInt(rows.Rows(0)("IncidentNFIRS")))
         Assert.Equal("14:05", rows.Rows(0)("DispatchTimeNFIRS"))
+        Assert.Equal(Date.Today, CDate(rows.Rows(0)("DispatchDateNFIRS")))
+        Assert.Equal({Date.Today.AddDays(1), Date.Today.AddDays(1), Date.Today.AddDays(1)},
+                     {"EnrouteDateNFIRS", "OnSceneDateNFIRS", "CloseDateNFIRS"}.Select(Function(c) CDate(rows.Rows(0)(c))).ToArray())
         Assert.Equal("MAIN", rows.Rows(0)("LocStreetName"))
         Assert.Equal("COLDEN", rows.Rows(0)("City"))
         Assert.Equal("14033", rows.Rows(0)("ZipCode"))
@@ -293,6 +343,9 @@ Public Class ErieImporterTests
         Mail.Deliver(Message(Sender, "CHARMS Notice", "SYSTEM MAINTENANCE TONIGHT" & vbLf & "NO REPORT" & vbLf))
         Mail.Deliver(Message(Sender, "Weekly Report", CharmsBody("25000001")))
         Mail.Deliver(Message("someone@else.test", "CHARMS Close Out", CharmsBody("25000002")))
+        ' A report the database refuses (an apartment longer than Incidents.Appartment holds) stays
+        ' on the server for the next run.
+        Mail.Deliver(Message(Sender, "CHARMS Close Out", CharmsBody("25000003", "45 N MAIN ST VLN Apt: REAR BUILDING BEHIND THE MAIN HOUSE PAST THE GARAGE Cross Street: ELM ST")))
         Dim log As List(Of String) = Nothing
         Ui.Run(Sub()
                    InImporter("frmErie_CHARMS_Importer",
@@ -307,7 +360,8 @@ Public Class ErieImporterTests
         Assert.Contains("Incorrect Subject..Email Deleted", log)
         Assert.Contains("Unknown Sender..Email Deleted", log)
         Assert.DoesNotContain("Database updated successfully", log)
-        Assert.Equal(0, Mail.Count())
+        Assert.Contains(log, Function(l) l.StartsWith("DATABASE WRITE ERROR"))
+        Assert.Equal(1, Mail.Count())
         Assert.Equal(0, Incidents().Rows.Count)
     End Sub
 
