@@ -194,6 +194,9 @@ Public Class frmOnondaga_Importer
 
                             '*********Attachment File of Email Message***********
                             Try
+                                ' A message with no attachment leaves an empty file, so the last
+                                ' message's attachment is never read again.
+                                System.IO.File.Delete(AttachmentFilePath)
                                 If (System.IO.File.Exists(AttachmentFilePath)) = False Then
                                     System.IO.File.Create(AttachmentFilePath).Dispose()
                                 End If
@@ -314,6 +317,7 @@ Public Class frmOnondaga_Importer
         StreetType = String.Empty
         Municipality = String.Empty
         ZipCode = String.Empty
+        State = String.Empty
         CrossStreet = String.Empty
         Direction = "1"
         DispatchDate = New Date
@@ -327,6 +331,7 @@ Public Class frmOnondaga_Importer
         CallerName = String.Empty
         CallerPhone = String.Empty
         Naritive = String.Empty
+        DuplicateIncident = False
 
         '*****************Local Incident Number********************
         Try
@@ -337,17 +342,17 @@ Public Class frmOnondaga_Importer
             s = RawIncidentListBox.Items(CurrentListBoxPosition)
             ' Each scan re-reads the current line before it advances, so it exits with the
             ' position one past the matching line. If no line holds the label, it stops with s on
-            ' the second-to-last line, and that line is still parsed below when it is longer than
-            ' 10 characters. An empty list throws on the first Items(0) read.
-            While Not (s.Contains("Case Number:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+            ' the last line, which is not parsed below. An empty list throws on the first Items(0)
+            ' read.
+            While Not (s.Contains("Case Number:") Or CurrentListBoxPosition >= NumberOfEntries)
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
                 CurrentListBoxPosition = CurrentListBoxPosition + 1
             End While
 
             b = s.Length
-            ' Lines of 10 characters or fewer are treated as holding no value, and the field stays
-            ' empty.
-            If b > 10 Then
+            ' Lines of 10 characters or fewer, or without the label, are treated as holding no
+            ' value, and the field stays empty.
+            If b > 10 And s.Contains("Case Number:") Then
                 e = s.IndexOf(":")
                 ' Mid is 1-based and IndexOf is 0-based, so Mid(s, e + 2, ...) starts right after
                 ' the colon. Example: a colon at index 11 gives Mid(s, 13, 20), the 20 characters
@@ -371,7 +376,7 @@ Public Class frmOnondaga_Importer
                 b = 0
                 e = 0
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
-                While Not (s.Contains("Case Number:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+                While Not (s.Contains("Case Number:") Or CurrentListBoxPosition >= NumberOfEntries)
                     s = RawIncidentListBox.Items(CurrentListBoxPosition)
                     CurrentListBoxPosition = CurrentListBoxPosition + 1
                 End While
@@ -395,7 +400,7 @@ Public Class frmOnondaga_Importer
                 b = 0
                 e = 0
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
-                While Not (s.Contains("Case Number:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+                While Not (s.Contains("Case Number:") Or CurrentListBoxPosition >= NumberOfEntries)
                     s = RawIncidentListBox.Items(CurrentListBoxPosition)
                     CurrentListBoxPosition = CurrentListBoxPosition + 1
                 End While
@@ -412,6 +417,9 @@ Public Class frmOnondaga_Importer
                 End If
 
             End If
+            ' Without a "Case Number:" line the message is no incident, and the catch below ends
+            ' the parse without saving.
+            If Not s.Contains("Case Number:") Then Throw New Exception("No Case Number line")
         Catch ex As Exception
             LogListBox.Items.Add("ERROR READING INCIDENT NUMBER" & Chr(13) & ex.Message)
             LogListBox.Items.Add("")
@@ -514,22 +522,22 @@ Public Class frmOnondaga_Importer
                 b = StreetName.Length
                 If b >= 4 Then
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 1, 2).Contains("NE") Then
+                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 3).Contains(" NE") Then
                         StreetSuffix = "NE"
                         StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 3).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 1, 2).Contains("NW") Then
+                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 3).Contains(" NW") Then
                         StreetSuffix = "NW"
                         StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 3).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 1, 2).Contains("SE") Then
+                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 3).Contains(" SE") Then
                         StreetSuffix = "SE"
                         StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 3).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 1, 2).Contains("SW") Then
+                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 3).Contains(" SW") Then
                         StreetSuffix = "SW"
                         StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 3).Trim
                     End If
@@ -601,12 +609,12 @@ Public Class frmOnondaga_Importer
             b = 0
             e = 0
             s = RawIncidentListBox.Items(CurrentListBoxPosition)
-            While Not (s.Contains("Event Type Code:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+            While Not (s.Contains("Event Type Code:") Or CurrentListBoxPosition >= NumberOfEntries)
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
                 CurrentListBoxPosition = CurrentListBoxPosition + 1
             End While
             b = s.Length
-            If b > 10 Then
+            If b > 10 And s.Contains("Event Type Code:") Then
                 e = s.IndexOf(":")
                 ' Skips the five characters after the colon and keeps up to 50 from there.
                 Description = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 7, 50)).Trim
@@ -624,13 +632,13 @@ Public Class frmOnondaga_Importer
             b = 0
             e = 0
             s = RawIncidentListBox.Items(CurrentListBoxPosition)
-            While Not (s.Contains("Caller Name:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+            While Not (s.Contains("Caller Name:") Or CurrentListBoxPosition >= NumberOfEntries)
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
                 CurrentListBoxPosition = CurrentListBoxPosition + 1
             End While
 
             b = s.Length
-            If b > 10 Then
+            If b > 10 And s.Contains("Caller Name:") Then
                 e = s.IndexOf(":")
                 CallerName = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 2, 25)).Trim
             End If
@@ -647,13 +655,13 @@ Public Class frmOnondaga_Importer
             b = 0
             e = 0
             s = RawIncidentListBox.Items(CurrentListBoxPosition)
-            While Not (s.Contains("Caller Phone Number:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+            While Not (s.Contains("Caller Phone Number:") Or CurrentListBoxPosition >= NumberOfEntries)
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
                 CurrentListBoxPosition = CurrentListBoxPosition + 1
             End While
 
             b = s.Length
-            If b > 10 Then
+            If b > 10 And s.Contains("Caller Phone Number:") Then
                 e = s.IndexOf(":")
                 CallerPhone = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 2, 20)).Trim
             End If
@@ -670,13 +678,13 @@ Public Class frmOnondaga_Importer
             b = 0
             e = 0
             s = RawIncidentListBox.Items(CurrentListBoxPosition)
-            While Not (s.Contains("Municipality:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+            While Not (s.Contains("Municipality:") Or CurrentListBoxPosition >= NumberOfEntries)
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
                 CurrentListBoxPosition = CurrentListBoxPosition + 1
             End While
 
             b = s.Length
-            If b > 10 Then
+            If b > 10 And s.Contains("Municipality:") Then
                 e = s.IndexOf(":")
                 ' Reads up to five characters after the colon, enough for the four-letter codes
                 ' below.
@@ -743,12 +751,12 @@ Public Class frmOnondaga_Importer
             b = 0
             e = 0
             s = RawIncidentListBox.Items(CurrentListBoxPosition)
-            While Not (s.Contains("Area:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+            While Not (s.Contains("Area:") Or CurrentListBoxPosition >= NumberOfEntries)
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
                 CurrentListBoxPosition = CurrentListBoxPosition + 1
             End While
             b = s.Length
-            If b > 10 Then
+            If b > 10 And s.Contains("Area:") Then
                 ' Finds "Area:" through its last two characters "a:", and the first "a:" on the
                 ' line wins. Mid(s, e + 4, 6) starts three after the "a", skipping the colon and
                 ' one more character.
@@ -768,13 +776,13 @@ Public Class frmOnondaga_Importer
             b = 0
             e = 0
             s = RawIncidentListBox.Items(CurrentListBoxPosition)
-            While Not (s.Contains("Dispatch Time:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+            While Not (s.Contains("Dispatch Time:") Or CurrentListBoxPosition >= NumberOfEntries)
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
                 CurrentListBoxPosition = CurrentListBoxPosition + 1
             End While
 
             b = s.Length
-            If b > 10 Then
+            If b > 10 And s.Contains("Dispatch Time:") Then
                 ' Takes six characters ending three before the end of the line. For a line ending
                 ' in "14:32:05" this is " 14:32", trimmed to "14:32".
                 CloseTime = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, b - 8, 6)).Trim
@@ -811,7 +819,7 @@ Public Class frmOnondaga_Importer
             b = 0
             e = 0
             s = RawIncidentListBox.Items(CurrentListBoxPosition)
-            While Not (s.Contains("Assigned Units:") Or CurrentListBoxPosition >= NumberOfEntries - 1)
+            While Not (s.Contains("Assigned Units:") Or CurrentListBoxPosition >= NumberOfEntries)
                 s = RawIncidentListBox.Items(CurrentListBoxPosition)
                 CurrentListBoxPosition = CurrentListBoxPosition + 1
             End While
@@ -961,6 +969,7 @@ Public Class frmOnondaga_Importer
                 Else
                     DuplicateIncident = False
                 End If
+                dr.Close()
                 Mysqlconn.Close()
                 command.Dispose()
                 Mysqlconn.Dispose()
