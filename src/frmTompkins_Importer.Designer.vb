@@ -133,7 +133,6 @@ Partial Class frmTompkins_Importer
         'Label15
         '
         Label15.AutoSize = True
-        Label15.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "Fire Offset", True))
         Label15.Location = New System.Drawing.Point(772, 238)
         Label15.Name = "Label15"
         Label15.Size = New System.Drawing.Size(71, 16)
@@ -532,7 +531,7 @@ Partial Class frmTompkins_Importer
         '
         'EmsApparatusTextBox1
         '
-        Me.EmsApparatusTextBox1.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "ApparatusList_2", True))
+        Me.EmsApparatusTextBox1.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "EmsApparatus", True))
         Me.EmsApparatusTextBox1.Location = New System.Drawing.Point(703, 404)
         Me.EmsApparatusTextBox1.Name = "EmsApparatusTextBox1"
         Me.EmsApparatusTextBox1.Size = New System.Drawing.Size(373, 23)
@@ -559,7 +558,6 @@ Partial Class frmTompkins_Importer
         'Label5
         '
         Me.Label5.AutoSize = True
-        Me.Label5.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "CountyID", True))
         Me.Label5.Location = New System.Drawing.Point(700, 212)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(143, 16)
@@ -569,7 +567,6 @@ Partial Class frmTompkins_Importer
         'Label6
         '
         Me.Label6.AutoSize = True
-        Me.Label6.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopPassword", True))
         Me.Label6.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label6.Location = New System.Drawing.Point(773, 86)
         Me.Label6.Name = "Label6"
@@ -591,7 +588,6 @@ Partial Class frmTompkins_Importer
         'Label7
         '
         Me.Label7.AutoSize = True
-        Me.Label7.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "PopEmailAddress", True))
         Me.Label7.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label7.Location = New System.Drawing.Point(742, 57)
         Me.Label7.Name = "Label7"
@@ -634,7 +630,6 @@ Partial Class frmTompkins_Importer
         'Label12
         '
         Me.Label12.AutoSize = True
-        Me.Label12.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popPortNumber", True))
         Me.Label12.Font = New System.Drawing.Font("Tahoma", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label12.Location = New System.Drawing.Point(722, 115)
         Me.Label12.Name = "Label12"
@@ -683,7 +678,6 @@ Partial Class frmTompkins_Importer
         'Label16
         '
         Me.Label16.AutoSize = True
-        Me.Label16.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "ApparatusList", True))
         Me.Label16.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label16.Location = New System.Drawing.Point(707, 293)
         Me.Label16.Name = "Label16"
@@ -710,7 +704,6 @@ Partial Class frmTompkins_Importer
         'Label17
         '
         Me.Label17.AutoSize = True
-        Me.Label17.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popEmailFilter", True))
         Me.Label17.Location = New System.Drawing.Point(700, 145)
         Me.Label17.Name = "Label17"
         Me.Label17.Size = New System.Drawing.Size(145, 16)
@@ -720,7 +713,6 @@ Partial Class frmTompkins_Importer
         'Label18
         '
         Me.Label18.AutoSize = True
-        Me.Label18.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "popEmailFilter", True))
         Me.Label18.Location = New System.Drawing.Point(735, 177)
         Me.Label18.Name = "Label18"
         Me.Label18.Size = New System.Drawing.Size(110, 16)

@@ -320,7 +320,7 @@ Public Class frmTompkins_Importer
                     ' Flagged messages keep their sequence numbers until the folder is closed, so
                     ' later jj values still point at the intended messages.
                     For jj As Integer = 1 To emailCountMax
-                        MessageFrom = MsgSet.Item(jj - 1).From.ToString.Trim
+                        MessageFrom = MsgSet.Item(jj - 1).From.Email.Trim
                         MessageTo = MsgSet.Item(jj - 1).To.ToString.Trim
                         MessageSubject = MsgSet.Item(jj - 1).Subject.ToString.Trim
                         LogListBox.Items.Add("From: " & MessageFrom)
@@ -610,13 +610,14 @@ Public Class frmTompkins_Importer
             Loop
             strLength = lineofdata.Length
             ' Takes the text after the first colon of the "Date/Time:" line, then ten characters
-            ' starting three before the first slash. On any failure DispatchDate keeps its reset
-            ' value, and the unit run-time lines can still set it later.
+            ' starting three before the first slash, counting a space put in front so a value that
+            ' starts with the date is read too. On any failure DispatchDate keeps its reset value,
+            ' and the unit run-time lines can still set it later.
             If strLength > 10 Then
                 starti = lineofdata.IndexOf(":")
                 lineofdata = Trim(Mid(lineofdata, starti + 2, 20)).Trim
                 starti = lineofdata.IndexOf("/")
-                DispatchDate = Trim(Mid(lineofdata, starti - 2, 10)).Trim
+                DispatchDate = Trim(Mid(" " & lineofdata, starti - 1, 10)).Trim
                 DispatchDate = DispatchDate.ToShortDateString
 
             End If
@@ -738,19 +739,19 @@ Public Class frmTompkins_Importer
                 strLength = StreetName.Length
                 If strLength >= 4 Then
                     'Possible direction suffix in street name
-                    If Mid(StreetName, strLength - 1, 2).Contains("NE") Then
+                    If Mid(StreetName, strLength - 2, 3).Contains(" NE") Then
                         StreetSuffix = "NE"
                         StreetName = Mid(StreetName, 1, strLength - 3).Trim
                     End If
-                    If Mid(StreetName, strLength - 1, 2).Contains("NW") Then
+                    If Mid(StreetName, strLength - 2, 3).Contains(" NW") Then
                         StreetSuffix = "NW"
                         StreetName = Mid(StreetName, 1, strLength - 3).Trim
                     End If
-                    If Mid(StreetName, strLength - 1, 2).Contains("SE") Then
+                    If Mid(StreetName, strLength - 2, 3).Contains(" SE") Then
                         StreetSuffix = "SE"
                         StreetName = Mid(StreetName, 1, strLength - 3).Trim
                     End If
-                    If Mid(StreetName, strLength - 1, 2).Contains("SW") Then
+                    If Mid(StreetName, strLength - 2, 3).Contains(" SW") Then
                         StreetSuffix = "SW"
                         StreetName = Mid(StreetName, 1, strLength - 3).Trim
                     End If
@@ -887,9 +888,9 @@ Public Class frmTompkins_Importer
                                 DispatchDate = DispatchDate.ToShortDateString
                             End If
                         Next
-                        EnrouteDate = DispatchDate
-                        OnsceneDate = DispatchDate
-                        CloseDate = DispatchDate
+                        If EnrouteTime = "" Then EnrouteDate = DispatchDate
+                        If OnsceneTime = "" Then OnsceneDate = DispatchDate
+                        If CloseTime = "" Then CloseDate = DispatchDate
                     Catch
                     End Try
 
@@ -1120,7 +1121,7 @@ Public Class frmTompkins_Importer
                 starti = lineofdata.IndexOf(":")
                 lineofdata = Trim(Mid(lineofdata, starti + 2, 20)).Trim
                 starti = lineofdata.IndexOf("/")
-                DispatchDate = Trim(Mid(lineofdata, starti - 2, 10)).Trim
+                DispatchDate = Trim(Mid(" " & lineofdata, starti - 1, 10)).Trim
                 DispatchDate = DispatchDate.ToShortDateString
 
             End If
@@ -1220,19 +1221,19 @@ Public Class frmTompkins_Importer
                 strLength = StreetName.Length
                 If strLength >= 4 Then
                     'Possible direction suffix in street name
-                    If Mid(StreetName, strLength - 1, 2).Contains("NE") Then
+                    If Mid(StreetName, strLength - 2, 3).Contains(" NE") Then
                         StreetSuffix = "NE"
                         StreetName = Mid(StreetName, 1, strLength - 3).Trim
                     End If
-                    If Mid(StreetName, strLength - 1, 2).Contains("NW") Then
+                    If Mid(StreetName, strLength - 2, 3).Contains(" NW") Then
                         StreetSuffix = "NW"
                         StreetName = Mid(StreetName, 1, strLength - 3).Trim
                     End If
-                    If Mid(StreetName, strLength - 1, 2).Contains("SE") Then
+                    If Mid(StreetName, strLength - 2, 3).Contains(" SE") Then
                         StreetSuffix = "SE"
                         StreetName = Mid(StreetName, 1, strLength - 3).Trim
                     End If
-                    If Mid(StreetName, strLength - 1, 2).Contains("SW") Then
+                    If Mid(StreetName, strLength - 2, 3).Contains(" SW") Then
                         StreetSuffix = "SW"
                         StreetName = Mid(StreetName, 1, strLength - 3).Trim
                     End If
@@ -1310,8 +1311,8 @@ Public Class frmTompkins_Importer
         'Get Apparatus Info
         Try
 
-            ' The unit list comes from the ApparatusList_2 column through the setup tab. It is not
-            ' the EmsApparatus column shown on the import tab.
+            ' The unit list is read from the setup tab box, which is bound to the same
+            ' EmsApparatus column as the import tab.
             Dim DeptVehicles() As String = Split(EmsApparatusTextBox1.Text, ",")
             icount = 0
             lineofdata = ""
@@ -1343,9 +1344,9 @@ Public Class frmTompkins_Importer
                                 DispatchDate = DispatchDate.ToShortDateString
                             End If
                         Next
-                        EnrouteDate = DispatchDate
-                        OnsceneDate = DispatchDate
-                        CloseDate = DispatchDate
+                        If EnrouteTime = "" Then EnrouteDate = DispatchDate
+                        If OnsceneTime = "" Then OnsceneDate = DispatchDate
+                        If CloseTime = "" Then CloseDate = DispatchDate
                     Catch
                     End Try
 

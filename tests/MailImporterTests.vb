@@ -172,10 +172,11 @@ Public Class MailImporterTests
         Station("Tompkins_Importer", "127.0.0.1", Mail.PopPort, "Fire Call", "E9,L9", "F", "M", 10)
         WithImporter("frmTompkins_Importer", Sub()
                                                  Dim f = Ui.Forms().frmTompkins_Importer
-                                                 Assert.Equal({"127.0.0.1", "fire", "secret", Sender, "Fire Call", "E9,L9", "F", "M", "M91,M92", "M91"},
+                                                 Assert.Equal({"127.0.0.1", "fire", "secret", Sender, "Fire Call", "E9,L9", "F", "M", "M91,M92", "M91,M92"},
                                                               {f.PopHostTextBox.Text, f.UserNameTextBox.Text, f.PasswordTextBox.Text, f.AcceptEmailFromTextBox.Text, f.SubjectLineFilterTextBox.Text,
                                                                f.FireApparatusTextBox1.Text, f.FireIDTextBox.Text, f.EmsIDTextBox.Text, f.EmsApparatusTextBox.Text, f.EmsApparatusTextBox1.Text})
                                                  Assert.Equal({CDec(Mail.PopPort), 10D, 3D}, {f.popPortNumber.Value, f.FireOffset.Value, f.EmsOffset.Value})
+                                                 Assert.Equal("Password :", f.Label6.Text)
                                                  Assert.Contains("Database Connection Successful", Items(f.LogListBox))
                                                  Assert.True(f.GetMailButton.Enabled AndAlso f.GetMailButton.Visible)
                                                  Assert.False(f.ParseIncidentButton.Visible)
@@ -206,6 +207,21 @@ Public Class MailImporterTests
         Assert.Contains("Case Number: FD-26-000123", File.ReadAllText(Path.Combine(DataFolder, "Incident_Attachment.txt")))
         Assert.Contains("See attached report.", File.ReadAllText(Path.Combine(DataFolder, "Incident_Message.txt")))
         Assert.Equal(0, Mail.Count())
+    End Sub
+
+    <Fact>
+    Public Sub OnondagaReadsALabelOnTheLastLineAndLeavesAMissingOneEmpty()
+        Station("Onondaga_Importer", "127.0.0.1", Mail.PopPort, "Fire Call", "E141,R14", "34", "", 100)
+        Db.Exec("INSERT INTO City_ZipCodeList (Customers_CustomerID, City, State, ZipCode) VALUES (1, 'CAMILLUS', 'NY', '13031')")
+        ' No caller name line, and the case number on the last line.
+        Dim report = OnondagaReport().Replace("Caller Name: JOHN SMITH" & vbLf, "").Replace("Case Number: FD-26-000123" & vbLf, "") &
+                     vbLf & "Case Number: FD-26-000123"
+        Mail.Deliver(Message(Sender, "Fire Call 26-000123", "See attached report.", report))
+        WithImporter("frmOnondaga_Importer", Sub() Ui.Forms().frmOnondaga_Importer.GetMailButton.PerformClick())
+        Dim rows = Incidents()
+        Assert.Equal(1, rows.Rows.Count)
+        AssertIncident(rows.Rows(0), 2600223, "FD-26-000123", {"14:33", "14:35", "14:41", "14:32"}, "4521", "W", "GENESEE", "ST", "CAMILLUS")
+        Assert.Equal({"", "315-555-1212"}, {rows.Rows(0)("Name"), rows.Rows(0)("Phone")}.Select(Function(x) CStr(x)).ToArray())
     End Sub
 
     Private Shared Sub OswegoGetMail(server As String, port As Integer)
@@ -243,7 +259,7 @@ Public Class MailImporterTests
     Private Shared Sub TompkinsGetMail(server As String, port As Integer)
         Station("Tompkins_Importer", server, port, "Dispatch", "E9,L9", "F", "M", 10)
         Db.Exec("INSERT INTO City_ZipCodeList (Customers_CustomerID, City, State, ZipCode) VALUES (1, 'ITHACA', 'NY', '14850')")
-        Mail.Deliver(Message(Sender, "Dispatch F26-00123", TompkinsBody()))
+        Mail.Deliver(Message("County 911 <" & Sender & ">", "Dispatch F26-00123", TompkinsBody()))
         Mail.Deliver(Message("stranger@elsewhere.example", "Dispatch F26-00999", TompkinsBody().Replace("00123", "00999")))
         WithImporter("frmTompkins_Importer", Sub()
                                                  Dim f = Ui.Forms().frmTompkins_Importer
@@ -303,6 +319,10 @@ Public Class MailImporterTests
     Public Sub TompkinsAdminParseReparsesTheSavedMessageAndRefreshesAttendance()
         AdminParse("Tompkins_Importer", "frmTompkins_Importer", TompkinsBody(), "E9,L9", "F", "M")
         AssertIncident(Incidents().Rows(0), 2600123, "F26-00123", {"14:33", "14:34", "14:41", "15:20"}, "215", "N", "TIOGA", "ST", "ITHACA")
+        ' A street type ending in NE is no direction.
+        AdminParse("Tompkins_Importer", "frmTompkins_Importer", TompkinsBody().Replace("TIOGA ST", "PINE LANE"), "E9,L9", "F", "M")
+        AssertIncident(Incidents().Rows(0), 2600123, "F26-00123", {"14:33", "14:34", "14:41", "15:20"}, "215", "N", "PINE", "LANE", "ITHACA")
+        Assert.Equal("", Incidents().Rows(0)("LocSuffix"))
     End Sub
 
     ' ---------- 4. a second delivery of the same incident ----------
