@@ -273,6 +273,7 @@ Partial Class frmOswego_Importer
         Me.NfirsIncidentNumberOffset.DataBindings.Add(New System.Windows.Forms.Binding("Value", Me.FireStationBindingSource, "Fire Offset", True))
         Me.NfirsIncidentNumberOffset.Location = New System.Drawing.Point(643, 263)
         Me.NfirsIncidentNumberOffset.Maximum = New Decimal(New Integer() {99999, 0, 0, 0})
+        Me.NfirsIncidentNumberOffset.Minimum = New Decimal(New Integer() {99, 0, 0, -2147483648})
         Me.NfirsIncidentNumberOffset.Name = "NfirsIncidentNumberOffset"
         Me.NfirsIncidentNumberOffset.ReadOnly = True
         Me.NfirsIncidentNumberOffset.RightToLeft = System.Windows.Forms.RightToLeft.No
@@ -550,7 +551,6 @@ Partial Class frmOswego_Importer
         'Label16
         '
         Me.Label16.AutoSize = True
-        Me.Label16.DataBindings.Add(New System.Windows.Forms.Binding("Text", Me.FireStationBindingSource, "ApparatusList", True))
         Me.Label16.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Label16.Location = New System.Drawing.Point(710, 399)
         Me.Label16.Name = "Label16"

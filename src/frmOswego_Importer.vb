@@ -46,6 +46,8 @@ Public Class frmOswego_Importer
     Friend CloseDateFilter As Date = Date.Today
     Friend DuplicateIncident As Boolean = False
     Friend BusinessName As String = String.Empty
+    ' Set when the incident could not be read back or stored; its message then stays on the server.
+    Private ImportFailed As Boolean = False
 
     Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
@@ -212,9 +214,10 @@ Public Class frmOswego_Importer
                                     Catch ex As Exception
                                         LogListBox.Items.Add("FAILURE TO DOWNLOAD ATTACHMENTS" & vbCr & ex.Message)
                                     End Try
+                                    ImportFailed = False
                                     ReadIncident()
                                     'all finished with the message delete it
-                                    pop.DeleteMessage(i)
+                                    If Not ImportFailed Then pop.DeleteMessage(i)
                                     'increase the count for the number of message processed
                                     NumberOfProcessed = NumberOfProcessed + 1
                                     NumberOfProcessedTextBox.Text = NumberOfProcessed.ToString
@@ -284,7 +287,7 @@ Public Class frmOswego_Importer
                         Dim tmpHeaders As MailBee.Mime.MailMessageCollection = imap.DownloadMessageHeaders("1:" & LoopCount.ToString, False)
                         ' walk through the list of tmpHeaders downloading only the headers and displaying the From and Subject fields
                         For i As Integer = 1 To LoopCount
-                            sender_from = tmpHeaders(i - 1).From.ToString().Trim()
+                            sender_from = tmpHeaders(i - 1).From.Email.Trim()
                             recipient_to = tmpHeaders(i - 1).To.ToString().Trim()
                             subject = tmpHeaders(i - 1).Subject.ToString().Trim()
                             LogListBox.Items.Add("From: " & sender_from)
@@ -332,9 +335,10 @@ Public Class frmOswego_Importer
                                     Catch ex As Exception
                                         LogListBox.Items.Add("FAILURE TO DOWNLOAD ATTACHMENTS" & vbCr & ex.Message)
                                     End Try
+                                    ImportFailed = False
                                     ReadIncident()
                                     'all finished with the tmpMessage delete it
-                                    imap.DeleteMessages(i, False)
+                                    If Not ImportFailed Then imap.DeleteMessages(i, False)
                                     'increase the count for the number of tmpMessage processed
                                     NumberOfProcessed = NumberOfProcessed + 1
                                     NumberOfProcessedTextBox.Text = NumberOfProcessed.ToString
@@ -403,6 +407,7 @@ Public Class frmOswego_Importer
             End If
         Catch ex As Exception
             MessageBox.Show("ERROR READING INCIDENT" & vbCr & ex.Message)
+            ImportFailed = True
             Me.Cursor = Cursors.Default
             Exit Sub
         End Try
@@ -423,6 +428,7 @@ Public Class frmOswego_Importer
         StreetName = String.Empty
         StreetSuffix = String.Empty
         StreetType = String.Empty
+        Apt = String.Empty
         Municipality = String.Empty
         ZipCode = String.Empty
         CrossStreet = String.Empty
@@ -576,13 +582,15 @@ Public Class frmOswego_Importer
                 j = TempString.Length()
                 'if there is an apartment get it and remove it
                 If j > 4 Then
-                    If TempString.Contains("APT") Then
-                        i = TempString.LastIndexOf("APT")
+                    If TempString.Contains(" APT ") Then
+                        i = TempString.LastIndexOf(" APT ") + 1
                         Apt = Trim(Mid(TempString, i + 4, 8)).Trim()
+                        TempString = Trim(Mid(TempString, 1, i)).Trim()
                     End If
-                    If TempString.Contains("RM") Then
-                        i = TempString.LastIndexOf("RM")
+                    If TempString.Contains(" RM ") Then
+                        i = TempString.LastIndexOf(" RM ") + 1
                         Apt = Trim(Mid(TempString, i + 3, 8)).Trim()
+                        TempString = Trim(Mid(TempString, 1, i)).Trim()
                     End If
                 End If
 
@@ -882,9 +890,9 @@ Public Class frmOswego_Importer
                             DispatchDate = DispatchDate.ToShortDateString()
                         End If
                     Next
-                    EnrouteDate = DispatchDate
-                    OnsceneDate = DispatchDate
-                    CloseDate = DispatchDate
+                    If EnrouteTime = "" Then EnrouteDate = DispatchDate
+                    If OnsceneTime = "" Then OnsceneDate = DispatchDate
+                    If CloseTime = "" Then CloseDate = DispatchDate
                 Catch
 
                 End Try
@@ -959,7 +967,7 @@ Public Class frmOswego_Importer
 
             TempString = RawIncidentListBox.Items.Item(q)
             'write each line to the naritive
-            While q < RawLineCount - 1
+            While q < RawLineCount
                 TempString = RawIncidentListBox.Items.Item(q)
                 Naritive = Naritive & Trim(TempString) & vbCrLf
                 q = q + 1
@@ -1035,6 +1043,7 @@ Public Class frmOswego_Importer
         Catch ex As Exception
             LogListBox.Items.Add("ERROR Checking if incident exists" & vbCr & ex.Message)
             LogListBox.Items.Add("")
+            ImportFailed = True
             Me.Cursor = Cursors.Default
         End Try
     End Sub
@@ -1115,6 +1124,7 @@ Public Class frmOswego_Importer
         Catch ex As Exception
             LogListBox.Items.Add("DATABASE WRITE ERROR " & vbCr & ex.Message)
             LogListBox.Items.Add("")
+            ImportFailed = True
             Me.Cursor = Cursors.Default
         End Try
     End Sub
@@ -1145,6 +1155,7 @@ Public Class frmOswego_Importer
         Catch ex As Exception
             LogListBox.Items.Add("DATABASE WRITE ERROR TIMES" & vbCr & ex.Message)
             LogListBox.Items.Add("")
+            ImportFailed = True
             Me.Cursor = Cursors.Default
         End Try
     End Sub

@@ -227,7 +227,7 @@ Public Class MailImporterTests
     Private Shared Sub OswegoGetMail(server As String, port As Integer)
         Station("Oswego_Importer", server, port, "INCIDENT", "MX1,MX2", "MX", "", 5)
         Db.Exec("INSERT INTO City_ZipCodeList (Customers_CustomerID, City, State, ZipCode) VALUES (1, 'MEXICO', 'NY', '13114')")
-        Mail.Deliver(Message(Sender, "INCIDENT #26MX00123", OswegoBody()))
+        Mail.Deliver(Message("Oswego County 911 <" & Sender & ">", "INCIDENT #26MX00123", OswegoBody()))
         Mail.Deliver(Message("stranger@elsewhere.example", "INCIDENT #26MX00999", OswegoBody().Replace("00123", "00999")))
         WithImporter("frmOswego_Importer", Sub()
                                                Dim f = Ui.Forms().frmOswego_Importer
@@ -254,6 +254,36 @@ Public Class MailImporterTests
     <Fact>
     Public Sub OswegoGetMailOverImapImportsTheBody()
         OswegoGetMail(ImapHost, Mail.ImapPort)
+    End Sub
+
+    <Fact>
+    Public Sub OswegoKeepsTheUnitsLaterDatesAndEachIncidentsOwnApartment()
+        Station("Oswego_Importer", "127.0.0.1", Mail.PopPort, "INCIDENT", "MX1,MX2", "MX")
+        ' The first incident has an apartment, and its units go en route, arrive and clear the day
+        ' after dispatch; the second, read next, has no apartment.
+        Dim nextDay = Today.AddDays(1).ToString("MM\/dd\/yy")
+        Dim body = OswegoBody().Replace("Address: 120 N MAIN ST; SMITH RESIDENCE", "Address: 120 N MAIN ST APT 3")
+        For Each label In {"ENRT ", "ARRVD ", "CLEAR "}
+            body = body.Replace(label & Slashed, label & nextDay)
+        Next
+        Mail.Deliver(Message(Sender, "INCIDENT #26MX00123", body))
+        WithImporter("frmOswego_Importer", Sub()
+                                               Dim f = Ui.Forms().frmOswego_Importer
+                                               f.GetMailButton.PerformClick()
+                                               Mail.Deliver(Message(Sender, "INCIDENT #26MX00124", OswegoBody().Replace("00123", "00124")))
+                                               f.GetMailButton.PerformClick()
+                                           End Sub)
+        Dim rows = Incidents()
+        Assert.Equal(2, rows.Rows.Count)
+        Dim first = rows.Rows(0)
+        Assert.Equal("26MX00123", first("LocalIncidentNumber"))
+        Assert.Equal(Today, CDate(first("DispatchDateNFIRS")))
+        Assert.Equal({Today.AddDays(1), Today.AddDays(1), Today.AddDays(1)},
+                     {"EnrouteDateNFIRS", "OnSceneDateNFIRS", "CloseDateNFIRS"}.Select(Function(c) CDate(first(c))).ToArray())
+        Assert.Equal({"120", "N", "MAIN", "ST", "3"}, {first("LocNumberPost"), first("LocPrefix"), first("LocStreetName"), first("LocStreetType"), first("Appartment")}.Select(Function(x) CStr(x)).ToArray())
+        Assert.Equal("26MX00124", rows.Rows(1)("LocalIncidentNumber"))
+        Assert.Equal("", CStr(rows.Rows(1)("Appartment")))
+        Assert.Equal(0, Mail.Count())
     End Sub
 
     Private Shared Sub TompkinsGetMail(server As String, port As Integer)
@@ -424,5 +454,31 @@ Public Class MailImporterTests
                                              End Sub)
         Assert.Equal(0, Mail.Count())
         Assert.Equal(0, Incidents().Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub OswegoKeepsTheMessageWhenTheInsertFailsAndImportsItOnTheNextRun()
+        Station("Oswego_Importer", "127.0.0.1", Mail.PopPort, "INCIDENT", "MX1,MX2", "MX")
+        Mail.Deliver(Message(Sender, "INCIDENT #26MX00123", OswegoBody()))
+        Db.Exec("DROP TRIGGER IF EXISTS RefuseIncident")
+        Db.Exec("CREATE TRIGGER RefuseIncident BEFORE INSERT ON Incidents FOR EACH ROW SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'refused'")
+        Dim log As List(Of String) = Nothing, kept As Integer = -1
+        Try
+            WithImporter("frmOswego_Importer", Sub()
+                                                   Dim f = Ui.Forms().frmOswego_Importer
+                                                   f.GetMailButton.PerformClick()
+                                                   log = Items(f.LogListBox)
+                                                   kept = Mail.Count()
+                                                   Db.Exec("DROP TRIGGER RefuseIncident")
+                                                   f.GetMailButton.PerformClick()
+                                               End Sub)
+        Finally
+            Db.Exec("DROP TRIGGER IF EXISTS RefuseIncident")
+        End Try
+        Assert.Contains(log, Function(l) l.StartsWith("DATABASE WRITE ERROR"))
+        Assert.Equal(1, kept)
+        Assert.Equal(0, Mail.Count())
+        Assert.Equal(1, Incidents().Rows.Count)
+        Assert.Equal("26MX00123", Incidents().Rows(0)("LocalIncidentNumber"))
     End Sub
 End Class
