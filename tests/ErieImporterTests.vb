@@ -187,24 +187,19 @@ Public Class ErieImporterTests
         Mail.Deliver(Message(Sender, "Erie Dispatch", "ERIE COUNTY FIRE DISPATCH" & vbLf & "Nature: CAR FIRE" & vbLf &
                              "Location: 12 ELM LANE LANCASTER TOWN" & vbLf & "Remark: CALLER REPORTS SMOKE" & vbLf))
         ' The database refuses the insert on the first run only; the street's type ends in NE.
-        Db.Exec("DROP TRIGGER IF EXISTS RefuseIncident")
-        Db.Exec("CREATE TRIGGER RefuseIncident BEFORE INSERT ON Incidents FOR EACH ROW SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'refused'")
+        Db.RefuseIncidents(True)
         Dim log As List(Of String) = Nothing, kept As Integer = -1
-        Try
-            Ui.Run(Sub()
-                       InImporter("frmErie_Importer",
-                                  Sub(f)
-                                      Dim erie = DirectCast(f, Attendance_Demon.frmErie_Importer)
-                                      erie.GetMailButton.PerformClick()
-                                      log = Items(erie.LogListBox)
-                                      kept = Mail.Count()
-                                      Db.Exec("DROP TRIGGER RefuseIncident")
-                                      erie.GetMailButton.PerformClick()
-                                  End Sub)
-                   End Sub)
-        Finally
-            Db.Exec("DROP TRIGGER IF EXISTS RefuseIncident")
-        End Try
+        Ui.Run(Sub()
+                   InImporter("frmErie_Importer",
+                              Sub(f)
+                                  Dim erie = DirectCast(f, Attendance_Demon.frmErie_Importer)
+                                  erie.GetMailButton.PerformClick()
+                                  log = Items(erie.LogListBox)
+                                  kept = Mail.Count()
+                                  Db.RefuseIncidents(False)
+                                  erie.GetMailButton.PerformClick()
+                              End Sub)
+               End Sub)
         Assert.Contains(log, Function(l) l.StartsWith("DATABASE WRITE ERROR"))
         Assert.Equal(1, kept)
         Assert.Equal(0, Mail.Count())

@@ -460,21 +460,16 @@ Public Class MailImporterTests
     Public Sub OswegoKeepsTheMessageWhenTheInsertFailsAndImportsItOnTheNextRun()
         Station("Oswego_Importer", "127.0.0.1", Mail.PopPort, "INCIDENT", "MX1,MX2", "MX")
         Mail.Deliver(Message(Sender, "INCIDENT #26MX00123", OswegoBody()))
-        Db.Exec("DROP TRIGGER IF EXISTS RefuseIncident")
-        Db.Exec("CREATE TRIGGER RefuseIncident BEFORE INSERT ON Incidents FOR EACH ROW SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'refused'")
+        Db.RefuseIncidents(True)
         Dim log As List(Of String) = Nothing, kept As Integer = -1
-        Try
-            WithImporter("frmOswego_Importer", Sub()
-                                                   Dim f = Ui.Forms().frmOswego_Importer
-                                                   f.GetMailButton.PerformClick()
-                                                   log = Items(f.LogListBox)
-                                                   kept = Mail.Count()
-                                                   Db.Exec("DROP TRIGGER RefuseIncident")
-                                                   f.GetMailButton.PerformClick()
-                                               End Sub)
-        Finally
-            Db.Exec("DROP TRIGGER IF EXISTS RefuseIncident")
-        End Try
+        WithImporter("frmOswego_Importer", Sub()
+                                               Dim f = Ui.Forms().frmOswego_Importer
+                                               f.GetMailButton.PerformClick()
+                                               log = Items(f.LogListBox)
+                                               kept = Mail.Count()
+                                               Db.RefuseIncidents(False)
+                                               f.GetMailButton.PerformClick()
+                                           End Sub)
         Assert.Contains(log, Function(l) l.StartsWith("DATABASE WRITE ERROR"))
         Assert.Equal(1, kept)
         Assert.Equal(0, Mail.Count())

@@ -15,11 +15,18 @@ Public Module Db
     ''' <summary>Empties every table, adds customer 1 with the importer name given, and points the program at the test database.</summary>
     Public Sub Reset(Optional importerName As String = "")
         Attendance_Demon.My.MySettings.Default("DataDemonDatabaseConnectionString") = ConnectionString
+        RefuseIncidents(False)
         For Each table In Tables
             Exec("DELETE FROM " & table)
         Next
         Exec("INSERT INTO Customers (CustomerID, ImporterName) VALUES (1, @p0)", importerName)
         Exec("INSERT INTO FireStation (Customers_CustomerID, FDID, State) VALUES (1, '12345', 'NY')")
+    End Sub
+
+    ''' <summary>Makes the database refuse every new Incidents row (or take them again), as a failing server does.</summary>
+    Public Sub RefuseIncidents(refuse As Boolean)
+        Exec("DROP TRIGGER IF EXISTS RefuseIncident")
+        If refuse Then Exec("CREATE TRIGGER RefuseIncident BEFORE INSERT ON Incidents FOR EACH ROW SIGNAL SQLSTATE '45000' SET MESSAGE_TEXT = 'refused'")
     End Sub
 
     Private Function Command(connection As MySqlConnection, sql As String, values() As Object) As MySqlCommand
