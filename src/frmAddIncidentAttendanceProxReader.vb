@@ -187,10 +187,9 @@ Public Class frmAddIncidentAttendanceProxReader
 
     Private Sub CardNumberTextBox_TextChanged(sender As Object, e As EventArgs) Handles CardNumberTextBox.TextChanged
         Try
-            Dim lenfile As String = CardNumberTextBox.Text
             ' Only a 4-character entry triggers a lookup. This is how PIN entry starts a lookup
             ' without the reader timer.
-            If lenfile.Length = 4 Then
+            If CardNumberTextBox.Text.Length = 4 Then
                 LookupMember()
             End If
         Catch
