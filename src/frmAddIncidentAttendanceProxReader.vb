@@ -56,7 +56,7 @@ Public Class frmAddIncidentAttendanceProxReader
             lblTimeRenaining.Text = "00:00"
 
             ' Format incidents grid
-            tblAlarmsDataGridView.EnableHeadersVisualStyles() = False
+            tblAlarmsDataGridView.EnableHeadersVisualStyles = False
             tblAlarmsDataGridView.ColumnHeadersDefaultCellStyle.BackColor = Color.Orange
             ' Column 0 is the dispatch date, shown as a short date.
             tblAlarmsDataGridView.Columns(0).DefaultCellStyle.Format = "d"
