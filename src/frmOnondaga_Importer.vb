@@ -357,7 +357,7 @@ Public Class frmOnondaga_Importer
                 ' Mid is 1-based and IndexOf is 0-based, so Mid(s, e + 2, ...) starts right after
                 ' the colon. Example: a colon at index 11 gives Mid(s, 13, 20), the 20 characters
                 ' from index 12.
-                LocalIncidentNumber = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 2, 20)).Trim
+                LocalIncidentNumber = Trim(Mid(s, e + 2, 20)).Trim
             End If
         Catch ex As Exception
             LogListBox.Items.Add("ERROR READING LOCAL INCIDENT NUMBER" & Chr(13) & ex.Message)
@@ -388,10 +388,10 @@ Public Class frmOnondaga_Importer
                     ' colon selects the layout. With "F" there, 4 characters from five after the
                     ' colon are joined to 3 characters from eleven after it. Otherwise, 2
                     ' characters from five after are joined to 5 from nine after.
-                    If Microsoft.VisualBasic.Strings.Mid(s, e + 5, 1).Trim = "F" Then
-                        IncidentNumber = Microsoft.VisualBasic.Strings.Mid(s, e + 6, 4).Trim & Microsoft.VisualBasic.Strings.Mid(s, e + 12, 3).Trim
+                    If Mid(s, e + 5, 1).Trim = "F" Then
+                        IncidentNumber = Mid(s, e + 6, 4).Trim & Mid(s, e + 12, 3).Trim
                     Else
-                        IncidentNumber = Microsoft.VisualBasic.Strings.Mid(s, e + 6, 2).Trim & Microsoft.VisualBasic.Strings.Mid(s, e + 10, 5).Trim
+                        IncidentNumber = Mid(s, e + 6, 2).Trim & Mid(s, e + 10, 5).Trim
                     End If
                 End If
             Else
@@ -413,7 +413,7 @@ Public Class frmOnondaga_Importer
                     ' offset is added. Example: "21", "0" and "1234" give "2101234", and an offset
                     ' of 100 makes it 2101334. If the joined text is not numeric, the conversion
                     ' throws and the catch below ends the parse without saving.
-                    IncidentNumber = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 6, 2)).Trim + "0" + Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 11, 4)).Trim + Fire_OffsetNumericUpDown.Value
+                    IncidentNumber = Trim(Mid(s, e + 6, 2)).Trim + "0" + Trim(Mid(s, e + 11, 4)).Trim + Fire_OffsetNumericUpDown.Value
                 End If
 
             End If
@@ -445,15 +445,15 @@ Public Class frmOnondaga_Importer
             s = RawIncidentListBox.Items(CurrentListBoxPosition)
             b = s.Length
             If b > 10 Then
-                s = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, 1, 50)).Trim
+                s = Trim(Mid(s, 1, 50)).Trim
                 ' A slash marks an intersection. The text before it is the street, up to 25
                 ' characters after it are the cross street, and Direction becomes "2". A plain
                 ' address sets Direction to "1". Mid(s, 1, e - 1) drops the character just before
                 ' the slash.
                 If s.Contains("/") Then
                     e = s.IndexOf("/")
-                    StreetName = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, 1, e - 1)).Trim
-                    CrossStreet = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 2, 25)).Trim
+                    StreetName = Trim(Mid(s, 1, e - 1)).Trim
+                    CrossStreet = Trim(Mid(s, e + 2, 25)).Trim
                     StreetNumber = ""
                     Direction = "2"
                 Else
@@ -461,8 +461,8 @@ Public Class frmOnondaga_Importer
                     ' on the negative length, so the catch leaves the address fields as they were
                     ' reset.
                     e = s.IndexOf(" ")
-                    StreetNumber = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, 1, e)).Trim
-                    StreetName = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 1, 50)).Trim
+                    StreetNumber = Trim(Mid(s, 1, e)).Trim
+                    StreetName = Trim(Mid(s, e + 1, 50)).Trim
                     Direction = "1"
                     CrossStreet = ""
                     ' A first word that is not numeric is cleared, and the street name still
@@ -475,44 +475,44 @@ Public Class frmOnondaga_Importer
                 ' Each prefix check strips the prefix and keeps at most 20 further characters.
                 ' Example: "N MAIN ST" gives prefix "N" and name "MAIN ST". One-letter prefixes
                 ' need a space in the second position, so they never match a two-letter prefix.
-                If Microsoft.VisualBasic.Strings.Mid(StreetName, 1, 2).Contains("N ") Then
+                If Mid(StreetName, 1, 2).Contains("N ") Then
                     StreetPrefix = "N"
-                    StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 3, 20).Trim
+                    StreetName = Mid(StreetName, 3, 20).Trim
                 End If
 
-                If Microsoft.VisualBasic.Strings.Mid(StreetName, 1, 2).Contains("S ") Then
+                If Mid(StreetName, 1, 2).Contains("S ") Then
                     StreetPrefix = "S"
-                    StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 3, 20).Trim
+                    StreetName = Mid(StreetName, 3, 20).Trim
                 End If
 
-                If Microsoft.VisualBasic.Strings.Mid(StreetName, 1, 2).Contains("E ") Then
+                If Mid(StreetName, 1, 2).Contains("E ") Then
                     StreetPrefix = "E"
-                    StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 3, 20).Trim
+                    StreetName = Mid(StreetName, 3, 20).Trim
                 End If
 
-                If Microsoft.VisualBasic.Strings.Mid(StreetName, 1, 2).Contains("W ") Then
+                If Mid(StreetName, 1, 2).Contains("W ") Then
                     StreetPrefix = "W"
-                    StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 3, 20).Trim
+                    StreetName = Mid(StreetName, 3, 20).Trim
                 End If
 
-                If Microsoft.VisualBasic.Strings.Mid(StreetName, 1, 3).Contains("NE ") Then
+                If Mid(StreetName, 1, 3).Contains("NE ") Then
                     StreetPrefix = "NE"
-                    StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 4, 20).Trim
+                    StreetName = Mid(StreetName, 4, 20).Trim
                 End If
 
-                If Microsoft.VisualBasic.Strings.Mid(StreetName, 1, 3).Contains("NW ") Then
+                If Mid(StreetName, 1, 3).Contains("NW ") Then
                     StreetPrefix = "NW"
-                    StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 4, 20).Trim
+                    StreetName = Mid(StreetName, 4, 20).Trim
                 End If
 
-                If Microsoft.VisualBasic.Strings.Mid(StreetName, 1, 3).Contains("SE ") Then
+                If Mid(StreetName, 1, 3).Contains("SE ") Then
                     StreetPrefix = "SE"
-                    StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 4, 20).Trim
+                    StreetName = Mid(StreetName, 4, 20).Trim
                 End If
 
-                If Microsoft.VisualBasic.Strings.Mid(StreetName, 1, 3).Contains("SW ") Then
+                If Mid(StreetName, 1, 3).Contains("SW ") Then
                     StreetPrefix = "SW"
-                    StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 4, 20).Trim
+                    StreetName = Mid(StreetName, 4, 20).Trim
                 End If
 
                 ' b is measured once for all the suffix checks. After one match the name is
@@ -522,44 +522,44 @@ Public Class frmOnondaga_Importer
                 b = StreetName.Length
                 If b >= 4 Then
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 3).Contains(" NE") Then
+                    If Mid(StreetName, b - 2, 3).Contains(" NE") Then
                         StreetSuffix = "NE"
-                        StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 3).Trim
+                        StreetName = Mid(StreetName, 1, b - 3).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 3).Contains(" NW") Then
+                    If Mid(StreetName, b - 2, 3).Contains(" NW") Then
                         StreetSuffix = "NW"
-                        StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 3).Trim
+                        StreetName = Mid(StreetName, 1, b - 3).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 3).Contains(" SE") Then
+                    If Mid(StreetName, b - 2, 3).Contains(" SE") Then
                         StreetSuffix = "SE"
-                        StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 3).Trim
+                        StreetName = Mid(StreetName, 1, b - 3).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 3).Contains(" SW") Then
+                    If Mid(StreetName, b - 2, 3).Contains(" SW") Then
                         StreetSuffix = "SW"
-                        StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 3).Trim
+                        StreetName = Mid(StreetName, 1, b - 3).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 1, 2).Contains(" N") Then
+                    If Mid(StreetName, b - 1, 2).Contains(" N") Then
                         StreetSuffix = "N"
-                        StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 2).Trim
+                        StreetName = Mid(StreetName, 1, b - 2).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 1, 2).Contains(" S") Then
+                    If Mid(StreetName, b - 1, 2).Contains(" S") Then
                         StreetSuffix = "S"
-                        StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 2).Trim
+                        StreetName = Mid(StreetName, 1, b - 2).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 1, 2).Contains(" E") Then
+                    If Mid(StreetName, b - 1, 2).Contains(" E") Then
                         StreetSuffix = "E"
-                        StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 2).Trim
+                        StreetName = Mid(StreetName, 1, b - 2).Trim
                     End If
 
-                    If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 1, 2).Contains(" W") Then
+                    If Mid(StreetName, b - 1, 2).Contains(" W") Then
                         StreetSuffix = "W"
-                        StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 2).Trim
+                        StreetName = Mid(StreetName, 1, b - 2).Trim
                     End If
 
                     ' The last word becomes the street type when it is 2, 3 or 4 characters long.
@@ -568,23 +568,23 @@ Public Class frmOnondaga_Importer
                     ' and name "MAIN". A numeric last word stays in the name.
                     b = StreetName.Length
                     If b >= 4 Then
-                        If Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 1).Contains(" ") Then
-                            StreetType = Microsoft.VisualBasic.Strings.Mid(StreetName, b - 1, 2).Trim
+                        If Mid(StreetName, b - 2, 1).Contains(" ") Then
+                            StreetType = Mid(StreetName, b - 1, 2).Trim
                             If Not IsNumeric(StreetType) Then
-                                StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 3).Trim
+                                StreetName = Mid(StreetName, 1, b - 3).Trim
                             End If
-                        ElseIf Microsoft.VisualBasic.Strings.Mid(StreetName, b - 3, 1).Contains(" ") Then
-                            StreetType = Microsoft.VisualBasic.Strings.Mid(StreetName, b - 2, 3).Trim
+                        ElseIf Mid(StreetName, b - 3, 1).Contains(" ") Then
+                            StreetType = Mid(StreetName, b - 2, 3).Trim
                             ' "31F" is never used as a street type and stays in the name.
-                            If Microsoft.VisualBasic.Strings.Mid(StreetType, 1, 3).Trim = "31F" Then
+                            If Mid(StreetType, 1, 3).Trim = "31F" Then
                                 StreetType = ""
                             ElseIf Not IsNumeric(StreetType) Then
-                                StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 4).Trim
+                                StreetName = Mid(StreetName, 1, b - 4).Trim
                             End If
-                        ElseIf Microsoft.VisualBasic.Strings.Mid(StreetName, b - 4, 1).Contains(" ") Then
-                            StreetType = Microsoft.VisualBasic.Strings.Mid(StreetName, b - 3, 4).Trim
+                        ElseIf Mid(StreetName, b - 4, 1).Contains(" ") Then
+                            StreetType = Mid(StreetName, b - 3, 4).Trim
                             If Not IsNumeric(StreetType) Then
-                                StreetName = Microsoft.VisualBasic.Strings.Mid(StreetName, 1, b - 5).Trim
+                                StreetName = Mid(StreetName, 1, b - 5).Trim
                             End If
                         End If
                     End If
@@ -617,7 +617,7 @@ Public Class frmOnondaga_Importer
             If b > 10 And s.Contains("Event Type Code:") Then
                 e = s.IndexOf(":")
                 ' Skips the five characters after the colon and keeps up to 50 from there.
-                Description = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 7, 50)).Trim
+                Description = Trim(Mid(s, e + 7, 50)).Trim
             End If
         Catch ex As Exception
             LogListBox.Items.Add("ERROR READING INCIDENT DESCRIPTION" & Chr(13) & ex.Message)
@@ -640,7 +640,7 @@ Public Class frmOnondaga_Importer
             b = s.Length
             If b > 10 And s.Contains("Caller Name:") Then
                 e = s.IndexOf(":")
-                CallerName = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 2, 25)).Trim
+                CallerName = Trim(Mid(s, e + 2, 25)).Trim
             End If
         Catch ex As Exception
             LogListBox.Items.Add("ERROR READING CALLER NAME" & Chr(13) & ex.Message)
@@ -663,7 +663,7 @@ Public Class frmOnondaga_Importer
             b = s.Length
             If b > 10 And s.Contains("Caller Phone Number:") Then
                 e = s.IndexOf(":")
-                CallerPhone = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 2, 20)).Trim
+                CallerPhone = Trim(Mid(s, e + 2, 20)).Trim
             End If
         Catch ex As Exception
             LogListBox.Items.Add("ERROR READING CALLER NUMBER" & Chr(13) & ex.Message)
@@ -688,7 +688,7 @@ Public Class frmOnondaga_Importer
                 e = s.IndexOf(":")
                 ' Reads up to five characters after the colon, enough for the four-letter codes
                 ' below.
-                Municipality = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 2, 5)).Trim
+                Municipality = Trim(Mid(s, e + 2, 5)).Trim
             End If
             ' Each Replace works on substrings of the current value, in this order. A value that
             ' matches no code stays as the raw code. The expanded name is what LookupZipCode
@@ -761,7 +761,7 @@ Public Class frmOnondaga_Importer
                 ' line wins. Mid(s, e + 4, 6) starts three after the "a", skipping the colon and
                 ' one more character.
                 e = s.IndexOf("a:")
-                ZipCode = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e + 4, 6)).Trim
+                ZipCode = Trim(Mid(s, e + 4, 6)).Trim
             End If
         Catch ex As Exception
             LogListBox.Items.Add("ERROR READING ZIPCODE" & Chr(13) & ex.Message)
@@ -785,14 +785,14 @@ Public Class frmOnondaga_Importer
             If b > 10 And s.Contains("Dispatch Time:") Then
                 ' Takes six characters ending three before the end of the line. For a line ending
                 ' in "14:32:05" this is " 14:32", trimmed to "14:32".
-                CloseTime = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, b - 8, 6)).Trim
+                CloseTime = Trim(Mid(s, b - 8, 6)).Trim
                 e = s.IndexOf("-")
 
                 ' Takes 11 characters starting three before the first hyphen: a leading character,
                 ' two characters before the hyphen and eight from the hyphen on. Assigning the
                 ' text to a Date uses implicit conversion in the current culture's date format. An
                 ' unparsable date throws and is logged.
-                CloseDate = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 11)).Trim
+                CloseDate = Trim(Mid(s, e - 2, 11)).Trim
                 CloseDate = CloseDate.ToShortDateString
             End If
 
@@ -837,11 +837,11 @@ Public Class frmOnondaga_Importer
                             ' index 20 it covers indexes 17 to 22: the two hour digits, the colon,
                             ' the two minute digits and the character before the hour, which Trim
                             ' removes when it is a space.
-                            If DispatchTime > Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 6)).Trim Or DispatchTime = "" Then
-                                DispatchTime = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 6)).Trim
+                            If DispatchTime > Trim(Mid(s, e - 2, 6)).Trim Or DispatchTime = "" Then
+                                DispatchTime = Trim(Mid(s, e - 2, 6)).Trim
                             End If
                             e = s.IndexOf("-")
-                            DispatchDate = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 11)).Trim
+                            DispatchDate = Trim(Mid(s, e - 2, 11)).Trim
                             DispatchDate = DispatchDate.ToShortDateString
                         End If
                     Next
@@ -854,11 +854,11 @@ Public Class frmOnondaga_Importer
                     For Each item As String In Filter
                         If s.Contains(item) And s.Contains("ER") Then
                             e = s.IndexOf(":")
-                            If EnrouteTime > Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 6)).Trim Or EnrouteTime = "" Then
-                                EnrouteTime = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 6)).Trim
+                            If EnrouteTime > Trim(Mid(s, e - 2, 6)).Trim Or EnrouteTime = "" Then
+                                EnrouteTime = Trim(Mid(s, e - 2, 6)).Trim
                             End If
                             e = s.IndexOf("-")
-                            EnrouteDate = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 11)).Trim
+                            EnrouteDate = Trim(Mid(s, e - 2, 11)).Trim
                             EnrouteDate = EnrouteDate.ToShortDateString
                         End If
                     Next
@@ -874,11 +874,11 @@ Public Class frmOnondaga_Importer
                     For Each item As String In Filter
                         If s.Contains(item) And s.Contains("OS") Then
                             e = s.IndexOf(":")
-                            If OnsceneTime > Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 6)).Trim Or OnsceneTime = "" Then
-                                OnsceneTime = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 6)).Trim
+                            If OnsceneTime > Trim(Mid(s, e - 2, 6)).Trim Or OnsceneTime = "" Then
+                                OnsceneTime = Trim(Mid(s, e - 2, 6)).Trim
                             End If
                             e = s.IndexOf("-")
-                            OnsceneDate = Microsoft.VisualBasic.Strings.Trim(Microsoft.VisualBasic.Strings.Mid(s, e - 2, 11)).Trim
+                            OnsceneDate = Trim(Mid(s, e - 2, 11)).Trim
                             OnsceneDate = OnsceneDate.ToShortDateString
                         End If
                     Next
