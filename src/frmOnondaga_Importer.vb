@@ -123,9 +123,9 @@ Public Class frmOnondaga_Importer
             Dim SubjectLineFilter As String = SubjectLineFilterTextBox.Text
             Dim PortNumber As Integer = Convert.ToInt32(popPortNumber.Value)
             Dim EmailFromAddress As String = String.Empty
-            Dim EmailFromTo As String = String.Empty
+            Dim EmailTo As String = String.Empty
             Dim EmailSubject As String = String.Empty
-            Dim InboxCount As Integer = 0
+            Dim ProcessedCount As Integer = 0
             Dim UnknownCount As Integer = 0
             Dim TotalMessagesToProcess As Integer = 25
             Dim LogFile As String = ApplicationPath & "\Data\" & "POP_log.txt"
@@ -158,7 +158,7 @@ Public Class frmOnondaga_Importer
                 For t As Integer = 1 To TotalMessagesToProcess
 
                     EmailFromAddress = pop.DownloadMessageHeader(t).From.Email.Trim
-                    EmailFromTo = pop.DownloadMessageHeader(t).To.AsString.Trim
+                    EmailTo = pop.DownloadMessageHeader(t).To.AsString.Trim
                     EmailSubject = pop.DownloadMessageHeader(t).Subject.Trim
 
                     LogListBox.Items.Add("From: " & EmailFromAddress)
@@ -219,8 +219,8 @@ Public Class frmOnondaga_Importer
                             ' session ends. Indexes 1 to TotalMessagesToProcess therefore stay
                             ' valid for the whole loop.
                             pop.DeleteMessage(t)
-                            InboxCount = InboxCount + 1
-                            NumberOfProcessedTextBox.Text = InboxCount.ToString
+                            ProcessedCount = ProcessedCount + 1
+                            NumberOfProcessedTextBox.Text = ProcessedCount.ToString
                             Me.Refresh()
                         Else
                             ' Messages that fail either filter are deleted from the server, not
@@ -243,7 +243,7 @@ Public Class frmOnondaga_Importer
                     End If
                     ' Shows what is left on the server after this run. Example: 30 in the inbox
                     ' with 25 handled leaves 5.
-                    InboxCountTextBox.Text = (MessageCount - UnknownCount - InboxCount).ToString
+                    InboxCountTextBox.Text = (MessageCount - UnknownCount - ProcessedCount).ToString
                     ' Lets the window process pending messages between downloads, because the loop
                     ' blocks the UI thread.
                     Application.DoEvents()
