@@ -167,14 +167,14 @@ Public Class frmErie_Importer
          ' deleted in that case.
          pop3.Connect(PopServerName, popPort)
          pop3.Login(PopAccountName, PopAccountPassword)
-         Dim MaxNumberIncidents As Integer = pop3.InboxMessageCount
-         InboxCountTextBox.Text = MaxNumberIncidents.ToString
+         Dim InboxCount As Integer = pop3.InboxMessageCount
+         InboxCountTextBox.Text = InboxCount.ToString
          LogListBox.Items.Add("Connection Successful")
          LogListBox.Items.Add("")
          Refresh()
-         If MaxNumberIncidents > 0 Then
-            If MaxNumberIncidents <= 25 Then
-               MaxMessageProccess = MaxNumberIncidents
+         If InboxCount > 0 Then
+            If InboxCount <= 25 Then
+               MaxMessageProccess = InboxCount
             End If
             For I As Integer = 1 To MaxMessageProccess
                PopMailFrom = pop3.DownloadMessageHeader(I).From.Email.Trim
@@ -244,7 +244,7 @@ Public Class frmErie_Importer
                   Refresh()
                End If
                ' Remaining count: 40 in the box with 3 rejected and 22 imported leaves 15.
-               InboxCountTextBox.Text = (MaxNumberIncidents - InvalidMailCounter - MessageCounter).ToString
+               InboxCountTextBox.Text = (InboxCount - InvalidMailCounter - MessageCounter).ToString
                ' Lets the form repaint and respond to input between messages while this handler
                ' runs.
                Application.DoEvents()
@@ -674,9 +674,9 @@ Public Class frmErie_Importer
          ' maximum beyond Integer range makes CInt throw; the catch logs it and the default number
          ' is used.
          If IsNumeric(myCommand.ExecuteScalar) Then
-            Dim intCompleteIncidents As Integer = CInt(myCommand.ExecuteScalar)
-            intCompleteIncidents += 1
-            IncidentNumber = intCompleteIncidents.ToString
+            Dim MaxIncident As Integer = CInt(myCommand.ExecuteScalar)
+            MaxIncident += 1
+            IncidentNumber = MaxIncident.ToString
          End If
          myMySqlConnection.Close()
       Catch ex As Exception
@@ -860,7 +860,7 @@ Public Class frmErie_Importer
       End Try
    End Sub
 
-   Private Sub MainForm_Closed(sender As Object, e As EventArgs) Handles Me.FormClosing
+   Private Sub frmErie_Importer_FormClosing(sender As Object, e As EventArgs) Handles Me.FormClosing
       Try
          ' On closing, the attendance form is re-enabled, shown and refreshed, if it has a window
          ' handle.
