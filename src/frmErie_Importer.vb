@@ -141,7 +141,6 @@ Public Class frmErie_Importer
          LogListBox.Items.Add("Connecting to mail server........")
          Refresh()
          Dim pop3 As New MailBee.Pop3Mail.Pop3
-         Dim InboxMessageNumber As Integer = 1
          Dim PopServerName As String = PopHostTextBox.Text
          Dim PopAccountName As String = UserNameTextBox.Text
          Dim PopAccountPassword As String = PasswordTextBox.Text
