@@ -71,7 +71,7 @@ Public Class frmErie_CHARMS_Importer
     ''' popSubjectFilter of this customer's FireStation row. A stored filter of exactly "Admin"
     ''' hides the import button and shows ParseIncidentButton.
     ''' </summary>
-    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmErie_CHARMS_Importer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             LogListBox.Items.Clear()
             IncidentListBox.Items.Clear()
@@ -1454,7 +1454,7 @@ Public Class frmErie_CHARMS_Importer
     ''' Re-enables the attendance form and shows it with a refreshed list, only if its window has
     ''' been created.
     ''' </summary>
-    Private Sub frmOnondaga_ADI_Closing(sender As Object, e As EventArgs) Handles Me.Closing
+    Private Sub frmErie_CHARMS_Importer_Closing(sender As Object, e As EventArgs) Handles Me.Closing
         Try
             If My.Forms.frmAddIncidentAttendanceProxReader.IsHandleCreated Then
                 My.Forms.frmAddIncidentAttendanceProxReader.Enabled = True
