@@ -367,7 +367,7 @@ Public Class frmErie_CHARMS_Importer
 
                         fromAddress = ImapMessage.Item(msgCount - 1).From.Email.Trim()
                         toAddress = ImapMessage.Item(msgCount - 1).To.ToString.Trim()
-                        subjectText = ImapMessage.Item(msgCount - 1).Subject.ToString.Trim()
+                        subjectText = ImapMessage.Item(msgCount - 1).Subject.Trim()
 
                         LogListBox.Items.Add("From: " & fromAddress)
                         LogListBox.Items.Add("Subject: " & subjectText)
