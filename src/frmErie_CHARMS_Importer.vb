@@ -356,7 +356,7 @@ Public Class frmErie_CHARMS_Importer
 
                     ' Headers for the whole batch come in one request. The collection is 0-based,
                     ' hence msgCount - 1 below.
-                    Dim ImapMessage As MailMessageCollection = MyMailBeeImapObject.DownloadMessageHeaders("1:" & MessagesToRead.ToString, False)
+                    Dim ImapHeaders As MailMessageCollection = MyMailBeeImapObject.DownloadMessageHeaders("1:" & MessagesToRead.ToString, False)
 
                     Dim msgCount As Integer
 
@@ -365,9 +365,9 @@ Public Class frmErie_CHARMS_Importer
                     ' the numbers stay valid throughout.
                     For msgCount = 1 To MessagesToRead
 
-                        fromAddress = ImapMessage.Item(msgCount - 1).From.Email.Trim()
-                        toAddress = ImapMessage.Item(msgCount - 1).To.ToString.Trim()
-                        subjectText = ImapMessage.Item(msgCount - 1).Subject.Trim()
+                        fromAddress = ImapHeaders.Item(msgCount - 1).From.Email.Trim()
+                        toAddress = ImapHeaders.Item(msgCount - 1).To.ToString.Trim()
+                        subjectText = ImapHeaders.Item(msgCount - 1).Subject.Trim()
 
                         LogListBox.Items.Add("From: " & fromAddress)
                         LogListBox.Items.Add("Subject: " & subjectText)
