@@ -289,7 +289,7 @@ Public Class frmOswego_Importer
                         For i As Integer = 1 To LoopCount
                             sender_from = tmpHeaders(i - 1).From.Email.Trim()
                             recipient_to = tmpHeaders(i - 1).To.ToString().Trim()
-                            subject = tmpHeaders(i - 1).Subject.ToString().Trim()
+                            subject = tmpHeaders(i - 1).Subject.Trim()
                             LogListBox.Items.Add("From: " & sender_from)
                             LogListBox.Items.Add("Subject: " & subject)
                             If sender_from = AcceptEmailFrom Or AcceptEmailFrom = "" Then
@@ -402,7 +402,7 @@ Public Class frmOswego_Importer
             objreader.Close()
             objreader.Dispose()
             'validate that the 2 digit agency code is valid
-            If Trim(CStr(AgencyCodeTextBox1.Text.Length)) >= 2 Then
+            If AgencyCodeTextBox1.Text.Length >= 2 Then
                 ParseFireIncident()
             End If
         Catch ex As Exception
@@ -473,7 +473,6 @@ Public Class frmOswego_Importer
             j = 0
             i = 0
             TempString = RawIncidentListBox.Items.Item(q)
-            TempString = CStr(RawIncidentListBox.Items.Item(q))
 
             ' example SUBJECT: INCIDENT #600048 - TRSPRT/ACCIDENT REPORTED: 0953 Fri 08/18/17
             While TempString.Contains("REPORTED:") = False And TempString.Contains("Date/Time:") = False And q < RawLineCount - 1
