@@ -535,24 +535,24 @@ Public Class frmOswego_Importer
 
         'reformatint the incident number to comply with state NFIRS
         Try
-            Dim CallerAgency As String = Trim(Mid(LocalIncidentNumber, 1, 2)).Trim
-            Dim IncidentNumber As String = Trim(Mid(LocalIncidentNumber, 5, 6)).Trim
-            If IncidentNumber.Length = 5 Then
-                IncidentNumber = IncidentNumber
+            Dim IncidentYear As String = Trim(Mid(LocalIncidentNumber, 1, 2)).Trim
+            Dim SequenceNumber As String = Trim(Mid(LocalIncidentNumber, 5, 6)).Trim
+            If SequenceNumber.Length = 5 Then
+                SequenceNumber = SequenceNumber
             End If
-            If IncidentNumber.Length = 4 Then
-                IncidentNumber = "0" & IncidentNumber
+            If SequenceNumber.Length = 4 Then
+                SequenceNumber = "0" & SequenceNumber
             End If
-            If IncidentNumber.Length = 3 Then
-                IncidentNumber = "00" & IncidentNumber
+            If SequenceNumber.Length = 3 Then
+                SequenceNumber = "00" & SequenceNumber
             End If
-            If IncidentNumber.Length = 2 Then
-                IncidentNumber = "000" & IncidentNumber
+            If SequenceNumber.Length = 2 Then
+                SequenceNumber = "000" & SequenceNumber
             End If
-            If IncidentNumber.Length = 1 Then
-                IncidentNumber = "0000" & IncidentNumber
+            If SequenceNumber.Length = 1 Then
+                SequenceNumber = "0000" & SequenceNumber
             End If
-            Dim FullNfirsNumber As String = CallerAgency & IncidentNumber
+            Dim FullNfirsNumber As String = IncidentYear & SequenceNumber
             Me.IncidentNumber = CInt(FullNfirsNumber)
             ' add incedent offset
             Me.IncidentNumber = Me.IncidentNumber + NfirsIncidentNumberOffset.Value
