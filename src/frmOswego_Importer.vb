@@ -285,7 +285,7 @@ Public Class frmOswego_Importer
                             LoopCount = InboxCount
                         End If
                         Dim tmpHeaders As MailBee.Mime.MailMessageCollection = imap.DownloadMessageHeaders("1:" & LoopCount.ToString, False)
-                        ' walk through the list of tmpHeaders downloading only the headers and displaying the From and Subject fields
+                        ' walk through the list of messages downloading only the headers and displaying the From and Subject fields
                         For i As Integer = 1 To LoopCount
                             sender_from = tmpHeaders(i - 1).From.Email.Trim()
                             recipient_to = tmpHeaders(i - 1).To.ToString().Trim()
@@ -337,9 +337,9 @@ Public Class frmOswego_Importer
                                     End Try
                                     ImportFailed = False
                                     ReadIncident()
-                                    'all finished with the tmpMessage delete it
+                                    'all finished with the message delete it
                                     If Not ImportFailed Then imap.DeleteMessages(i, False)
-                                    'increase the count for the number of tmpMessage processed
+                                    'increase the count for the number of message processed
                                     NumberOfProcessed = NumberOfProcessed + 1
                                     NumberOfProcessedTextBox.Text = NumberOfProcessed.ToString
                                     Me.Refresh()
