@@ -115,7 +115,7 @@ Public Class frmOswego_Importer
             Me.Refresh()
 
             'Create a new pop3 object
-            Dim POP As New Pop3()
+            Dim pop As New Pop3()
             Dim imap As New Imap()
 
             'setup the variables
