@@ -1542,7 +1542,7 @@ Public Class frmTompkins_Importer
                 LogListBox.Items.Add("")
                 Exit Sub
             End If
-            Dim MyNewIncidentDatabaseConnectionString As New MySqlConnection(MysqlDatabaseConnectionString)
+            Dim MyNewIncidentConnection As New MySqlConnection(MysqlDatabaseConnectionString)
             Dim sql As String = "INSERT INTO Incidents (Customers_CustomerID, IncidentNFIRS, " _
                        & "LocalIncidentNumber, DispatchDateNFIRS, DispatchTimeNFIRS, EnrouteDateNFIRS, " _
                        & "EnrouteTimeNFIRS, OnSceneDateNFIRS, OnsceneTimeNFIRS, CloseDateNFIRS, CloseTimeNFIRS, " _
@@ -1554,7 +1554,7 @@ Public Class frmTompkins_Importer
                        & "@CloseTime, @StreetNumber, @StreetPrefix, @StreetName, @StreetSuffix, @StreetType, " _
                        & "@CrossStreet, @IncidentDescription, @CallerName, @CallerPhoneNumber, @City, @State, " _
                        & "@ZipCode, @Appartment, @RipAndRun, @Direction, @MyFDIDNumber, @MyState)"
-            Dim MyNewIncidentCmd As New MySqlCommand(sql, MyNewIncidentDatabaseConnectionString)
+            Dim MyNewIncidentCmd As New MySqlCommand(sql, MyNewIncidentConnection)
             MyNewIncidentCmd.Parameters.Add("@Customers_CustomerID", MySqlDbType.VarChar).Value = GlobalCustomerID
             ' Stored as VarChar. The lookup in CheckIfIncidentExists compares it against CStr of
             ' the same number.
@@ -1587,9 +1587,9 @@ Public Class frmTompkins_Importer
             MyNewIncidentCmd.Parameters.Add("@Direction", MySqlDbType.VarChar).Value = Direction
             MyNewIncidentCmd.Parameters.Add("@MyFDIDNumber", MySqlDbType.VarChar).Value = DepartmentFDID
             MyNewIncidentCmd.Parameters.Add("@MyState", MySqlDbType.VarChar).Value = "NY"
-            MyNewIncidentDatabaseConnectionString.Open()
+            MyNewIncidentConnection.Open()
             MyNewIncidentCmd.ExecuteNonQuery()
-            MyNewIncidentDatabaseConnectionString.Close()
+            MyNewIncidentConnection.Close()
             LogListBox.Items.Add("Database updated successfully")
             LogListBox.Items.Add("")
         Catch ex As Exception
@@ -1602,7 +1602,7 @@ Public Class frmTompkins_Importer
     Private Sub UpdateIncidentTimes()
         Try
             'Initialize my sql database connection information
-            Dim mycheckIncidentDatabaseConnectionString As New MySqlConnection(MysqlDatabaseConnectionString)
+            Dim myUpdateIncidentConnection As New MySqlConnection(MysqlDatabaseConnectionString)
             ' Overwrites all four date/time pairs and the narrative unconditionally, so a later
             ' message with fewer unit lines replaces earlier times with empty ones. Address and
             ' description stay as first inserted.
@@ -1617,24 +1617,24 @@ Public Class frmTompkins_Importer
                                & "RipAndRun=@RipAndRun " _
                                & "WHERE IncidentID = @IncidentID " _
                                & "AND Customers_CustomerID = @CustomerID"
-            Dim mycheckIncidentCmd As New MySqlCommand(sql, mycheckIncidentDatabaseConnectionString)
+            Dim myUpdateIncidentCmd As New MySqlCommand(sql, myUpdateIncidentConnection)
             'Pass query string values
-            mycheckIncidentCmd.Parameters.Add("@DispatchDate", MySqlDbType.Date).Value = DispatchDate
-            mycheckIncidentCmd.Parameters.Add("@DispatchTime", MySqlDbType.VarChar).Value = DispatchTime
-            mycheckIncidentCmd.Parameters.Add("@EnrouteDate", MySqlDbType.Date).Value = EnrouteDate
-            mycheckIncidentCmd.Parameters.Add("@EnrouteTime", MySqlDbType.VarChar).Value = EnrouteTime
-            mycheckIncidentCmd.Parameters.Add("@OnsceneDate", MySqlDbType.Date).Value = OnsceneDate
-            mycheckIncidentCmd.Parameters.Add("@OnsceneTime", MySqlDbType.VarChar).Value = OnsceneTime
-            mycheckIncidentCmd.Parameters.Add("@CloseDate", MySqlDbType.Date).Value = CloseDate
-            mycheckIncidentCmd.Parameters.Add("@CloseTime", MySqlDbType.VarChar).Value = CloseTime
-            mycheckIncidentCmd.Parameters.Add("@RipAndRun", MySqlDbType.LongText).Value = Naritive
+            myUpdateIncidentCmd.Parameters.Add("@DispatchDate", MySqlDbType.Date).Value = DispatchDate
+            myUpdateIncidentCmd.Parameters.Add("@DispatchTime", MySqlDbType.VarChar).Value = DispatchTime
+            myUpdateIncidentCmd.Parameters.Add("@EnrouteDate", MySqlDbType.Date).Value = EnrouteDate
+            myUpdateIncidentCmd.Parameters.Add("@EnrouteTime", MySqlDbType.VarChar).Value = EnrouteTime
+            myUpdateIncidentCmd.Parameters.Add("@OnsceneDate", MySqlDbType.Date).Value = OnsceneDate
+            myUpdateIncidentCmd.Parameters.Add("@OnsceneTime", MySqlDbType.VarChar).Value = OnsceneTime
+            myUpdateIncidentCmd.Parameters.Add("@CloseDate", MySqlDbType.Date).Value = CloseDate
+            myUpdateIncidentCmd.Parameters.Add("@CloseTime", MySqlDbType.VarChar).Value = CloseTime
+            myUpdateIncidentCmd.Parameters.Add("@RipAndRun", MySqlDbType.LongText).Value = Naritive
             ' The customer condition keeps the update within the current customer's rows.
-            mycheckIncidentCmd.Parameters.AddWithValue("@IncidentID", GlobalIncidentID)
-            mycheckIncidentCmd.Parameters.AddWithValue("@CustomerID", GlobalCustomerID)
+            myUpdateIncidentCmd.Parameters.AddWithValue("@IncidentID", GlobalIncidentID)
+            myUpdateIncidentCmd.Parameters.AddWithValue("@CustomerID", GlobalCustomerID)
             'Open database and execute update
-            mycheckIncidentDatabaseConnectionString.Open()
-            mycheckIncidentCmd.ExecuteNonQuery()
-            mycheckIncidentDatabaseConnectionString.Close()
+            myUpdateIncidentConnection.Open()
+            myUpdateIncidentCmd.ExecuteNonQuery()
+            myUpdateIncidentConnection.Close()
             LogListBox.Items.Add("Times updated successfully")
             LogListBox.Items.Add("")
         Catch ex As Exception
