@@ -1088,8 +1088,8 @@ Public Class frmTompkins_Importer
                 If incidentSequence.Length = 3 Then incidentSequence = "00" & incidentSequence
                 If incidentSequence.Length = 2 Then incidentSequence = "000" & incidentSequence
                 If incidentSequence.Length = 1 Then incidentSequence = "0000" & incidentSequence
-                Dim FireIncidentNumber As String = incidentYear & incidentSequence
-                IncidentNumber = CInt(FireIncidentNumber)
+                Dim EmsIncidentNumber As String = incidentYear & incidentSequence
+                IncidentNumber = CInt(EmsIncidentNumber)
                 ' Adds the EMS offset as the control's display text, converted implicitly.
                 ' Non-numeric text throws, is logged as a local number error and ends the parse.
                 IncidentNumber = IncidentNumber + EmsOffset.Text
