@@ -204,11 +204,11 @@ Public Class frmTompkins_Importer
                             ' accepts every subject. Messages failing either filter are deleted
                             ' without being parsed.
                             If MessageSubject.Contains(SubjectFilter) Or (SubjectFilter = "") Then
-                                Dim ObjMessageBody = pop3.DownloadEntireMessage(jj)
+                                Dim ObjMessage = pop3.DownloadEntireMessage(jj)
                                 ' Builds a plain-text body from an HTML-only message so the
                                 ' line-based parsers have text to scan.
-                                ObjMessageBody.MakePlainBodyFromHtmlBody()
-                                Dim MessageBody As String = ObjMessageBody.bodyPlainText.ToString
+                                ObjMessage.MakePlainBodyFromHtmlBody()
+                                Dim MessageBody As String = ObjMessage.bodyPlainText.ToString
 
                                 Try
                                     If Not File.Exists(MessageFilePath) Then
@@ -229,8 +229,8 @@ Public Class frmTompkins_Importer
                                         File.Create(AttachmentFilePath).Dispose()
                                     End If
 
-                                    If ObjMessageBody.HasAttachments Then
-                                        For Each attach As MailBee.Mime.Attachment In ObjMessageBody.attachments
+                                    If ObjMessage.HasAttachments Then
+                                        For Each attach As MailBee.Mime.Attachment In ObjMessage.attachments
                                             'Save the attachment
                                             attach.Save(AttachmentFilePath, True)
                                         Next
@@ -329,9 +329,9 @@ Public Class frmTompkins_Importer
                             If MessageSubject.Contains(SubjectFilter) Or (SubjectFilter = "") Then
                                 ' False makes jj a sequence number, matching the header set
                                 ' fetched above.
-                                Dim ObjMessageBody = imap.DownloadEntireMessage(jj, False)
-                                ObjMessageBody.MakePlainBodyFromHtmlBody()
-                                Dim MessageBody As String = ObjMessageBody.bodyPlainText.ToString
+                                Dim ObjMessage = imap.DownloadEntireMessage(jj, False)
+                                ObjMessage.MakePlainBodyFromHtmlBody()
+                                Dim MessageBody As String = ObjMessage.bodyPlainText.ToString
 
                                 Try
                                     If Not File.Exists(MessageFilePath) Then
@@ -350,8 +350,8 @@ Public Class frmTompkins_Importer
                                         File.Create(AttachmentFilePath).Dispose()
                                     End If
 
-                                    If ObjMessageBody.HasAttachments Then
-                                        For Each attach As MailBee.Mime.Attachment In ObjMessageBody.attachments
+                                    If ObjMessage.HasAttachments Then
+                                        For Each attach As MailBee.Mime.Attachment In ObjMessage.attachments
                                             'Save the attachment
                                             attach.Save(AttachmentFilePath, True)
                                         Next
