@@ -71,7 +71,7 @@ Public Class frmTompkins_Importer
     Friend DuplicateIncident As Boolean = False
 
 
-    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmTompkins_Importer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
 
             LogListBox.Items.Clear()
@@ -1679,7 +1679,7 @@ Public Class frmTompkins_Importer
 
     End Sub
 
-    Private Sub frmOnondaga_ADI_Closing(sender As Object, e As EventArgs) Handles Me.Closing
+    Private Sub frmTompkins_Importer_Closing(sender As Object, e As EventArgs) Handles Me.Closing
         'Refresh Incident List on Add Incident Screen.
         Try
             ' Re-enables, shows and refreshes the add-incident form so it lists incidents imported
