@@ -147,7 +147,6 @@ Public Class frmTompkins_Importer
             Refresh()
             Dim pop3 As Pop3 = New MailBee.Pop3Mail.Pop3
             Dim imap As Imap = New ImapMail.Imap
-            Dim i As Integer = 1
             Dim HostName As String = PopHostTextBox.Text
             Dim UserName As String = UserNameTextBox.Text
             Dim PassWord As String = PasswordTextBox.Text
