@@ -186,7 +186,7 @@ Public Class frmTompkins_Importer
                 Refresh()
 
                 If emailCount > 0 Then
-                    If emailCount <= 25 Then emailCountMax = emailCount
+                    If emailCount <= emailCountMax Then emailCountMax = emailCount
                     ' POP3 keeps message numbers fixed for the whole session, so deleting message
                     ' jj does not shift the numbers of later messages. Deletions take effect only
                     ' when the session ends through Disconnect.
@@ -312,7 +312,7 @@ Public Class frmTompkins_Importer
                 Refresh()
 
                 If emailCount > 0 Then
-                    If emailCount <= 25 Then emailCountMax = emailCount
+                    If emailCount <= emailCountMax Then emailCountMax = emailCount
                     ' Fetches the headers of messages 1 to emailCountMax in one call. The
                     ' collection is zero-based, hence jj - 1.
                     Dim MsgSet As MailMessageCollection = imap.DownloadMessageHeaders("1:" & emailCountMax.ToString, False)
