@@ -56,7 +56,7 @@ Public Class frmIncidentImporter_ADI
     ''' Fills the registered-computer row for this customer and machine. The Setup combo box and the
     ''' Import tab text box both bind to its AdiPath column.
     ''' </summary>
-    Private Sub frmOnondaga_ADI_Load(sender As Object, e As EventArgs) _
+    Private Sub frmIncidentImporter_ADI_Load(sender As Object, e As EventArgs) _
     Handles MyBase.Load
         Try
             ImportIncidentDataGridView.EnableHeadersVisualStyles = False
@@ -640,7 +640,7 @@ Public Class frmIncidentImporter_ADI
     ''' Refreshes the attendance form's incident list only if that form's window handle exists.
     ''' Errors are ignored so closing is never blocked.
     ''' </summary>
-    Private Sub frmOnondaga_ADI_Closing(sender As Object, e As EventArgs) _
+    Private Sub frmIncidentImporter_ADI_Closing(sender As Object, e As EventArgs) _
     Handles Me.Closing
 
         Try

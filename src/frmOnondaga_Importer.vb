@@ -52,7 +52,7 @@ Public Class frmOnondaga_Importer
     Friend Direction As String = String.Empty
     Friend DuplicateIncident As Boolean = False
 
-    Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub frmOnondaga_Importer_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         Try
             LogListBox.Items.Clear()
@@ -1065,7 +1065,7 @@ Public Class frmOnondaga_Importer
     ''' Refreshes the attendance form's incident list so it shows new imports, but only when that
     ''' form's handle exists.
     ''' </summary>
-    Private Sub frmOnondaga_ADI_Closing(sender As Object, e As EventArgs) Handles Me.Closing
+    Private Sub frmOnondaga_Importer_Closing(sender As Object, e As EventArgs) Handles Me.Closing
         Try
             If frmAddIncidentAttendanceProxReader.IsHandleCreated = True Then
                 frmAddIncidentAttendanceProxReader.RefreshIncidentList()

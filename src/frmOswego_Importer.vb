@@ -49,7 +49,7 @@ Public Class frmOswego_Importer
     ' Set when the incident could not be read back or stored; its message then stays on the server.
     Private ImportFailed As Boolean = False
 
-    Private Sub MainForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub frmOswego_Importer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
             'clear the messages
             LogListBox.Items.Clear()
@@ -1191,7 +1191,7 @@ Public Class frmOswego_Importer
 
     End Sub
 
-    Private Sub frmOnondaga_ADI_Closing(sender As Object, e As EventArgs) Handles Me.Closing
+    Private Sub frmOswego_Importer_Closing(sender As Object, e As EventArgs) Handles Me.Closing
         Try
             If frmAddIncidentAttendanceProxReader.IsHandleCreated Then
                 frmAddIncidentAttendanceProxReader.Enabled = True
