@@ -321,7 +321,7 @@ Public Class frmTompkins_Importer
                     For jj As Integer = 1 To emailCountMax
                         MessageFrom = MsgSet.Item(jj - 1).From.Email.Trim
                         MessageTo = MsgSet.Item(jj - 1).To.ToString.Trim
-                        MessageSubject = MsgSet.Item(jj - 1).Subject.ToString.Trim
+                        MessageSubject = MsgSet.Item(jj - 1).Subject.Trim
                         LogListBox.Items.Add("From: " & MessageFrom)
                         LogListBox.Items.Add("Subject: " & MessageSubject)
                         If MessageFrom = AcceptFromEmail Or (AcceptFromEmail = "") Then
