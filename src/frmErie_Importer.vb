@@ -172,7 +172,7 @@ Public Class frmErie_Importer
          LogListBox.Items.Add("")
          Refresh()
          If InboxCount > 0 Then
-            If InboxCount <= 25 Then
+            If InboxCount <= MaxMessageProccess Then
                MaxMessageProccess = InboxCount
             End If
             For I As Integer = 1 To MaxMessageProccess

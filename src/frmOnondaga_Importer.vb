@@ -151,7 +151,7 @@ Public Class frmOnondaga_Importer
 
                 ' At most 25 messages are handled per click. The rest stay on the server for the
                 ' next run.
-                If MessageCount <= 25 Then
+                If MessageCount <= TotalMessagesToProcess Then
                     TotalMessagesToProcess = MessageCount
                 End If
 

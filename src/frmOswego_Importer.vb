@@ -158,7 +158,7 @@ Public Class frmOswego_Importer
 
                     If InboxCount > 0 Then
                         Dim LoopCount As Integer = 25
-                        If InboxCount <= 25 Then
+                        If InboxCount <= LoopCount Then
                             LoopCount = InboxCount
                         End If
                         ' walk through the list of messages downloading only the header and displays the subject and from from field
@@ -281,7 +281,7 @@ Public Class frmOswego_Importer
 
                     If InboxCount > 0 Then
                         Dim LoopCount As Integer = 25
-                        If InboxCount <= 25 Then
+                        If InboxCount <= LoopCount Then
                             LoopCount = InboxCount
                         End If
                         Dim tmpHeaders As MailBee.Mime.MailMessageCollection = imap.DownloadMessageHeaders("1:" & LoopCount.ToString, False)
